@@ -1,0 +1,34 @@
+Namespace ALLENEX.BS.CG.WindowUI
+    Public Class BSDateTimePicker
+        Inherits DateTimePicker
+
+        Sub New()
+            MyBase.New()
+            ' Custom must be set, or the picker ignores CustomFormat.
+            Me.Format = DateTimePickerFormat.Custom
+            Me.CustomFormat = RA.CustomFormat_DatePicker
+        End Sub
+
+        <System.ComponentModel.Browsable(True)>
+        Public Overrides Property Text As String
+            Get
+                Try
+                    Return String.Format(Convert.ToDateTime(Me.Value), RA.CustomFormat_DatePicker).ToString
+                Catch ex As Exception
+                    Return String.Format(Convert.ToDateTime(Now), RA.CustomFormat_DatePicker).ToString
+                End Try
+            End Get
+            Set(ByVal value As String)
+                Try
+                    ' Null text converts to DateTime.MinValue, below the picker's minimum, so it
+                    ' throws like unreadable text and falls back to Now.
+                    Me.Value = Convert.ToDateTime(String.Format(Convert.ToDateTime(value), RA.CustomFormat_DatePicker))
+                Catch ex As Exception
+                    Me.Value = Convert.ToDateTime(String.Format(Now, RA.CustomFormat_DatePicker))
+                End Try
+
+            End Set
+        End Property
+
+    End Class
+End Namespace
