@@ -37,20 +37,7 @@ End Class
 Public Class MyPanelTests
     <Fact>
     Public Sub MouseLeaveOnlyWhenThePointerLeavesThePanel()
-        Dim panel As New MyPanel With {.Location = New Point(10, 10), .Size = New Size(200, 100)}
-        Dim child As New Label With {.Location = New Point(20, 20), .Size = New Size(50, 30)}
-        panel.Controls.Add(child)
-        Dim left As Integer = 0
-        AddHandler panel.MouseLeave, Sub() left += 1
-        Using Host(panel)
-            PointAt(panel, 150, 80)
-            PointAt(panel, 30, 30)
-            PointAt(panel, 150, 80)
-            Assert.Equal(0, left)
-            PointAt(panel, 30, 30)
-            PointAt(panel, 400, 300)
-            Assert.True(left >= 1)
-        End Using
+        AssertLeavesOnlyWhenOutside(New MyPanel)
     End Sub
 End Class
 

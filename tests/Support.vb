@@ -25,10 +25,48 @@ Friend Module Support
         Pump()
     End Sub
 
+    ''' <summary>MouseLeave 只在指针真正离开面板 (及其子控件) 时发生, 移到子控件上不算.</summary>
+    Friend Sub AssertLeavesOnlyWhenOutside(ByVal panel As Panel)
+        panel.Location = New Point(10, 10)
+        panel.Size = New Size(200, 100)
+        panel.Controls.Add(New Label With {.Location = New Point(20, 20), .Size = New Size(50, 30)})
+        Dim left As Integer = 0
+        AddHandler panel.MouseLeave, Sub() left += 1
+        Using Host(panel)
+            PointAt(panel, 150, 80)
+            PointAt(panel, 30, 30)
+            PointAt(panel, 150, 80)
+            Assert.Equal(0, left)
+            PointAt(panel, 30, 30)
+            PointAt(panel, 400, 300)
+            Assert.True(left >= 1)
+        End Using
+    End Sub
+
     Friend Function Snapshot(ByVal c As Control) As Bitmap
         Dim b As New Bitmap(c.Width, c.Height)
         c.DrawToBitmap(b, New Rectangle(0, 0, c.Width, c.Height))
         Return b
+    End Function
+
+    ''' <summary>处理消息 ms 毫秒, 让计时器走动.</summary>
+    Friend Sub Wait(ByVal ms As Integer)
+        Dim until As Date = Date.Now.AddMilliseconds(ms)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        End While
+    End Sub
+
+    ''' <summary>区域内满足条件的像素个数.</summary>
+    Friend Function Count(ByVal b As Bitmap, ByVal area As Rectangle, ByVal test As Func(Of Color, Boolean)) As Integer
+        Dim n As Integer = 0
+        For x As Integer = Math.Max(area.Left, 0) To Math.Min(area.Right, b.Width) - 1
+            For y As Integer = Math.Max(area.Top, 0) To Math.Min(area.Bottom, b.Height) - 1
+                If test(b.GetPixel(x, y)) Then n += 1
+            Next
+        Next
+        Return n
     End Function
 
     Friend Function Flat(ByVal c As Color) As Bitmap

@@ -55,6 +55,7 @@ Partial Class BSExplainButtonEx
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ContextMenuStrip = Me.ContextMenuStrip1
         Me.Cursor = System.Windows.Forms.Cursors.Hand
         Me.DoubleBuffered = True
         Me.Name = "BSExplainButtonEx"

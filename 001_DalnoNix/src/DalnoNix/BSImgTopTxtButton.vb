@@ -61,7 +61,7 @@ Public Class BSImgTopTxtButton
         Set(ByVal value As Boolean)
             _IsJiaoDian = value
             ' Selecting starts the same darkening as hovering. It also clears IsJiaoDian on every
-            ' other BSIcoAndTxtButton in the same parent.
+            ' other BSImgTopTxtButton in the same parent.
             If _IsJiaoDian = True Then
                 jinru.Enabled = True
                 likai.Enabled = False
@@ -72,9 +72,9 @@ Public Class BSImgTopTxtButton
                     Dim Temp As UserControl = Me.Parent
                     For Each TempC As Control In Temp.Controls
                         Try
-                            If TypeOf TempC Is BSIcoAndTxtButton Then
+                            If TypeOf TempC Is BSImgTopTxtButton Then
                                 If Not (TempC.Equals(Me)) Then
-                                    Dim MSBSINA As BSIcoAndTxtButton = TempC
+                                    Dim MSBSINA As BSImgTopTxtButton = TempC
                                     MSBSINA.IsJiaoDian = False
                                 End If
                             End If

@@ -96,6 +96,21 @@ Namespace NativeNotifyStructures
     End Structure
 End Namespace
 
+Namespace NativeRegionTypes
+    Friend Structure NativeRegion
+        Public _left As Integer
+        Public _top As Integer
+        Public _right As Integer
+        Public _bottom As Integer
+    End Structure
+End Namespace
+
+Namespace NativeColorTypes
+    Friend Structure NativeColorData
+        Public _color As Integer
+    End Structure
+End Namespace
+
 Namespace NativeTrackingStructures
     ''' <summary>
     ''' The field order is the native layout. _size is the first field and comes before the region,
@@ -112,12 +127,12 @@ Namespace NativeTrackingStructures
     End Structure
 End Namespace
 
-Namespace RoundedShapes
+Namespace DalnoNix.BS.CG.WindowUI
     ''' <summary>
     ''' Builds closed outlines for a rectangle whose four corners each have their own size. Bounds
     ''' and radius are stored as given, with no validation.
     ''' </summary>
-    Friend Class RoundedRectangleShape
+    Friend Class RoundRectangle
 
 #Region " Fields "
 
@@ -134,6 +149,13 @@ Namespace RoundedShapes
             MyBase.New()
             SetBounds(bounds)
             SetCornerRadius(radius)
+        End Sub
+
+        ''' <summary>
+        ''' 四个角使用同一个圆角值.
+        ''' </summary>
+        Sub New(ByVal bounds As Rectangle, ByVal radius As Integer)
+            Me.New(bounds, New CornerRadius(radius))
         End Sub
 
 #End Region

@@ -209,4 +209,11 @@ Namespace oyt6AhQIiq56SI9maA
 #End Region
 
     End Class
+
+    ''' <summary>
+    ''' 标题按钮图形的样式.
+    ''' </summary>
+    Friend Enum ArrowStyle
+        Minimum
+    End Enum
 End Namespace
