@@ -4,7 +4,16 @@ Imports DalnoNix.BS.CG.WindowUI
 Public Class BSPanelTests
     <Fact>
     Public Sub PaintsFillBorderTitleAndLines()
-        Dim panel As New BSPanel With {.Size = New Size(200, 120), .BackBeginColor = Color.White, .BackEndColor = Color.Blue, .BorderWidth = 2, .BorderColor = Color.Red}
+        AssertPaintsFillBorderTitleAndLines(New BSPanel)
+    End Sub
+
+    ''' <summary>两个库的 BSPanel 画法相同: 渐变背景、边框、图标与标题、顶部线条、四条边线.</summary>
+    Friend Shared Sub AssertPaintsFillBorderTitleAndLines(ByVal panel As Object)
+        panel.Size = New Size(200, 120)
+        panel.BackBeginColor = Color.White
+        panel.BackEndColor = Color.Blue
+        panel.BorderWidth = 2
+        panel.BorderColor = Color.Red
         panel.BSText = "标题"
         panel.BSIcoImage = Flat(Color.Lime)
         panel.BSTopLineColor = Color.Magenta
@@ -76,7 +85,12 @@ End Class
 Public Class BSStatisticalCardTests
     <Fact>
     Public Sub DrawsCardTextsAndTheChosenArrow()
-        Dim card As New BSStatisticalCard With {.BSBackColor = Color.Ivory}
+        AssertDrawsCardTextsAndTheChosenArrow(New BSStatisticalCard)
+    End Sub
+
+    ''' <summary>两个库的统计卡片: 背景、文字, 以及只在 BSjiantouonfoo 时按 BSjiantoufanxiang 画出的箭头.</summary>
+    Friend Shared Sub AssertDrawsCardTextsAndTheChosenArrow(ByVal card As Object)
+        card.BSBackColor = Color.Ivory
         Dim up = Function(c As Color) Same(c, Color.FromArgb(216, 30, 6))
         Dim down = Function(c As Color) Same(c, Color.FromArgb(26, 173, 25))
         Using Host(card)

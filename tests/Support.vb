@@ -8,6 +8,7 @@ Friend Module Support
     Friend Function Host(ByVal ParamArray controls As Control()) As Form
         Dim form As New Form With {.StartPosition = FormStartPosition.Manual, .Location = New Point(0, 0), .ClientSize = New Size(700, 500)}
         form.Controls.AddRange(controls)
+        Cursor.Position = New Point(690, 490)
         form.Show()
         Pump()
         Return form
@@ -22,7 +23,7 @@ Friend Module Support
     ''' <summary>把指针移到控件内的一点 (客户区坐标).</summary>
     Friend Sub PointAt(ByVal c As Control, ByVal x As Integer, ByVal y As Integer)
         Cursor.Position = c.PointToScreen(New Point(x, y))
-        Pump()
+        Wait(40)
     End Sub
 
     ''' <summary>MouseLeave 只在指针真正离开面板 (及其子控件) 时发生, 移到子控件上不算.</summary>
@@ -41,6 +42,26 @@ Friend Module Support
             PointAt(panel, 400, 300)
             Assert.True(left >= 1)
         End Using
+    End Sub
+
+    ''' <summary>把一条窗口消息直接交给控件的 WndProc, 与系统发来的消息走同一条路.</summary>
+    Friend Sub Send(ByVal c As Control, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer)
+        Dim m As Message = Message.Create(c.Handle, msg, New IntPtr(wParam), New IntPtr(lParam))
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {m})
+        Pump()
+    End Sub
+
+    ''' <summary>在控件内的一点按下并松开鼠标左键.</summary>
+    Friend Sub ClickAt(ByVal c As Control, ByVal x As Integer, ByVal y As Integer)
+        Send(c, &H201, 1, (y << 16) Or x)
+        Send(c, &H202, 0, (y << 16) Or x)
+    End Sub
+
+    ''' <summary>向控件逐个发送字符.</summary>
+    Friend Sub TypeText(ByVal c As Control, ByVal text As String)
+        For Each ch As Char In text
+            Send(c, &H102, AscW(ch), 1)
+        Next
     End Sub
 
     Friend Function Snapshot(ByVal c As Control) As Bitmap
@@ -69,8 +90,8 @@ Friend Module Support
         Return n
     End Function
 
-    Friend Function Flat(ByVal c As Color) As Bitmap
-        Dim b As New Bitmap(8, 8)
+    Friend Function Flat(ByVal c As Color, Optional ByVal w As Integer = 8, Optional ByVal h As Integer = 8) As Bitmap
+        Dim b As New Bitmap(w, h)
         Using g As Graphics = Graphics.FromImage(b)
             g.Clear(c)
         End Using

@@ -2,11 +2,11 @@ Imports System.Drawing
 Imports System.Drawing.Drawing2D
 Imports ALLENEX.BS.CG.WindowUI
 
-Namespace RoundedCorners
+Namespace ALLENEX.BS.CG.WindowUI
 ''' <summary>
 ''' Class to  draw basics and advanced control shapes
 ''' </summary>
-Friend Class RoundedRectangle
+Friend Class RoundRectangle
     ''' <summary>
     ''' Every path method reads these fresh on each call, so changing bounds or radius changes only
     ''' paths built afterwards.
@@ -15,7 +15,7 @@ Friend Class RoundedRectangle
     Private _cornerRadius As CornerRadius
 
     ''' <summary>
-    ''' Initializes a new instance of the <see cref="RoundedRectangle"/> class.
+    ''' Initializes a new instance of the <see cref="RoundRectangle"/> class.
     ''' </summary>
     ''' <param name="r">The rectangle to fit the figure.</param>
     ''' <param name="radius">The corners radius.</param>
@@ -23,6 +23,13 @@ Friend Class RoundedRectangle
         SetBounds(r)
         SetCornerRadius(radius)
 	End Sub
+
+    ''' <summary>
+    ''' 四个角使用同一个圆角值.
+    ''' </summary>
+    Public Sub New(ByVal r As Rectangle, ByVal radius As Integer)
+        Me.New(r, New CornerRadius(radius))
+    End Sub
 
     ''' <summary>
     ''' Gets the rectangle to draw the figure into.
@@ -57,7 +64,7 @@ Friend Class RoundedRectangle
     ''' all the corners rounded
     ''' </summary>
     ''' <returns>The <see cref="GraphicsPath"/></returns>
-	Public Function GetRoundedPath() As GraphicsPath
+	Public Function ToGraphicsBezierPath() As GraphicsPath
         Dim path As New GraphicsPath()
 
         Dim x As Integer = GetBounds().X

@@ -557,6 +557,10 @@ Public Structure CornerRadius
 
     Public BottomRigth As Integer
 
+    Public Sub New(ByVal radius As Integer)
+        Me.New(radius, radius, radius, radius)
+    End Sub
+
     Public Sub New(ByVal topLeft As Integer, ByVal topRight As Integer, ByVal bottomLeft As Integer, ByVal bottomRight As Integer)
         Me.TopLeft = topLeft
         Me.TopRight = topRight

@@ -13,18 +13,18 @@ Namespace ALLENEX.BS.CG.WindowUI
         Public Overrides Property Text As String
             Get
                 Try
-                    Return String.Format(Convert.ToDateTime(Me.Value), RA.CustomFormat_DatePicker).ToString
+                    Return Convert.ToDateTime(Me.Value).ToString(RA.CustomFormat_DatePicker)
                 Catch ex As Exception
-                    Return String.Format(Convert.ToDateTime(Now), RA.CustomFormat_DatePicker).ToString
+                    Return Convert.ToDateTime(Now).ToString(RA.CustomFormat_DatePicker)
                 End Try
             End Get
             Set(ByVal value As String)
                 Try
                     ' Null text converts to DateTime.MinValue, below the picker's minimum, so it
                     ' throws like unreadable text and falls back to Now.
-                    Me.Value = Convert.ToDateTime(String.Format(Convert.ToDateTime(value), RA.CustomFormat_DatePicker))
+                    Me.Value = Convert.ToDateTime(Convert.ToDateTime(value).ToString(RA.CustomFormat_DatePicker))
                 Catch ex As Exception
-                    Me.Value = Convert.ToDateTime(String.Format(Now, RA.CustomFormat_DatePicker))
+                    Me.Value = Convert.ToDateTime(Now.ToString(RA.CustomFormat_DatePicker))
                 End Try
 
             End Set

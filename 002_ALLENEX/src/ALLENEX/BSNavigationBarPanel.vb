@@ -211,7 +211,14 @@ Partial Public Class BSNavigationBarPanel
         Me.Refresh()
     End Sub
 
-    Private Sub BSwinRiLi_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    ''' <summary>
+    ''' 先让 BSPanel 画完, 再画导航栏自己的底色、边线和图标, 不被 BSPanel 的背景盖住.
+    ''' </summary>
+    Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
+        BSwinRiLi_Paint(Me, e)
+    End Sub
+    Private Sub BSwinRiLi_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         Try
             Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
             Dim ColorBrush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
