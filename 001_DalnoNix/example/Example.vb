@@ -14,10 +14,26 @@ Module Example
         Console.Out.Flush()
     End Sub
 
+    Private Function NewCard(ByVal number As Integer, ByVal kind As String, ByVal answer As String, ByVal score As Decimal) As DalnoNix.BSDanXuanRichPanel
+        Dim c As New DalnoNix.BSDanXuanRichPanel With {.Width = 680, .BSTiHao = number, .BSXiaoTiXuHao = number - 1}
+        c.BSDaTiLeiXing = kind
+        c.BSTiMuRTF = "Question " & number & " (" & kind & ")"
+        c.BSARTF = "{\rtf1\ansi Option one}"
+        c.BSBRTF = "{\rtf1\ansi Option two}"
+        c.BSCRTF = "{\rtf1\ansi Option three}"
+        c.BSCanKaoDaAn = answer
+        c.BSFenZhi = score
+        c.BSLouXuanFenZhi = 1
+        c.BSJieXi = "The reference answer is " & answer & "."
+        AddHandler c.XieRuDaAn, Sub(id As Integer, da As Integer, xiao As Integer, daan As String) Say("BSDanXuanRichPanel.XieRuDaAn " & id & " " & daan & " score=" & c.BSHuoDeFenShu)
+        AddHandler c.JiuCuo, Sub(id As Integer, da As Integer, xiao As Integer) Say("BSDanXuanRichPanel.JiuCuo " & id)
+        Return c
+    End Function
+
     <STAThread()>
     Sub Main()
         Application.EnableVisualStyles()
-        Dim form As New Form With {.Text = "DalnoNix", .ClientSize = New Size(960, 600)}
+        Dim form As New Form With {.Text = "DalnoNix", .ClientSize = New Size(960, 700), .AutoScroll = True}
 
         Dim imgButton As New DalnoNix.BSImgAButton With {.Location = New Point(12, 12)}
         imgButton.CBtnzhengchang = Flat(Color.SteelBlue, 38, 38)
@@ -80,6 +96,35 @@ Module Example
             group.Controls.Add(top)
         Next
         form.Controls.Add(group)
+
+        Dim sheet As New DalnoNix.BSDanXuanBiaoQianList With {.Location = New Point(12, 450)}
+        AddHandler sheet.BSJiaoJuanClick, Sub() Say("BSDanXuanBiaoQianList.BSJiaoJuanClick")
+        AddHandler sheet.BSJiaoJuanOK, Sub() Say("BSDanXuanBiaoQianList.BSJiaoJuanOK DeFen=" & sheet.DeFen)
+        AddHandler sheet.BSBackClick, Sub() Say("BSDanXuanBiaoQianList.BSBackClick")
+        form.Controls.Add(sheet)
+        Dim cards As New Panel With {.Location = New Point(12, 615), .Size = New Size(700, 320), .AutoScroll = True}
+        Dim one As DalnoNix.BSDanXuanRichPanel = NewCard(1, "单选", "B", 2)
+        Dim multiple As DalnoNix.BSDanXuanRichPanel = NewCard(2, "多选", "AC", 4)
+        multiple.Top = one.Bottom + 10
+        cards.Controls.AddRange({one, multiple})
+        form.Controls.Add(cards)
+        For Each c As DalnoNix.BSDanXuanRichPanel In {one, multiple}
+            Dim tile As New DalnoNix.BSDanXuanButton With {.Size = New Size(35, 20), .BSText = c.BSTiHao.ToString(), .BSDanXuanRichPanel = c}
+            AddHandler tile.Click, Sub() Say("BSDanXuanButton.Click " & tile.BSText)
+            sheet.AddBSDanXuanButton(tile)
+        Next
+        sheet.RemainingSeconds = 300
+
+        Dim bsButton As New DalnoNix.BS.CG.WindowUI.BSButton With {.Location = New Point(420, 340), .Size = New Size(110, 36), .Text = "BSButton"}
+        bsButton.BSColorMode = DalnoNix.BS.CG.WindowUI.BSButton.BSCOLORTYPR.BLUE
+        AddHandler bsButton.Click, Sub() Say("BSButton.Click")
+        form.Controls.Add(bsButton)
+        Dim bsLabel As New DalnoNix.BSLabel With {.Location = New Point(545, 340), .Size = New Size(230, 38), .BSTextLeft = "左", .BSText = "BSLabel", .BSTextRight = "右", .BSTextRightRight = "!", .BSIcoImageLeft = Flat(Color.SeaGreen, 16, 16), .BSIcoImageRight = Flat(Color.Crimson, 16, 16)}
+        AddHandler bsLabel.Click, Sub() Say("BSLabel.Click")
+        form.Controls.Add(bsLabel)
+        Dim radio As New DalnoNix.BS.Framework.WindowUI.Controls.BSRadioButton With {.Location = New Point(420, 390), .Size = New Size(130, 24), .Text = "BSRadioButton"}
+        AddHandler radio.CheckedChanged, Sub() Say("BSRadioButton.Checked=" & radio.Checked)
+        form.Controls.Add(radio)
 
         AddHandler form.Shown, Sub() Say("shown")
         Application.Run(form)

@@ -212,7 +212,7 @@ Public Class BSDanXuanButton
         ' Focus is set before the scroll attempt, so a failed scroll still leaves this button
         ' marked as current.
         BSIsJiaoDian = True
-        currentPanel1.使用KasBSDanXuanButton(Me)
+        If Me.BSDanXuanRichPanel IsNot Nothing Then Me.BSDanXuanRichPanel.BSDanXuanButton = Me
         Me.Invalidate()
         If Me.BSDanXuanRichPanel IsNot Nothing Then
             Try

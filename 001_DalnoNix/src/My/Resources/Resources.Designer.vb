@@ -54,5 +54,29 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property check() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("check", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property close1() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("close1", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property DialogBoxTiShi() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("DialogBoxTiShi", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
+        Friend ReadOnly Property down_circle() As System.Drawing.Bitmap
+            Get
+                Return CType(ResourceManager.GetObject("down_circle", resourceCulture), System.Drawing.Bitmap)
+            End Get
+        End Property
+
     End Module
 End Namespace
