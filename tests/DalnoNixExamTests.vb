@@ -19,14 +19,15 @@ Friend Module Exam
         Return Find(Of BSDanXuanRich)(card).OrderBy(Function(o) o.Name).ToList()
     End Function
 
-    ''' <summary>确认框弹出后按下写着 text 的按钮; 返回弹出的次数.</summary>
-    Friend Function Answer(ByVal text As String, ByVal action As Action) As Integer
+    ''' <summary>对话框 T 弹出后 (先交给 look 看一眼) 按下写着 text 的按钮; 返回弹出的次数.</summary>
+    Friend Function Answer(Of T As Form)(ByVal text As String, ByVal action As Action, Optional ByVal look As Action(Of T) = Nothing) As Integer
         Dim shown As Integer = 0
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If TypeOf f Is DBoxGO AndAlso f.Visible Then
+                                       If TypeOf f Is T AndAlso f.Visible Then
                                            shown += 1
+                                           If look IsNot Nothing Then look(CType(CObj(f), T))
                                            Find(Of Button)(f).First(Function(b) b.Text = text).PerformClick()
                                        End If
                                    Next
@@ -316,14 +317,14 @@ Public Class BSDanXuanBiaoQianListTests
         Dim submit As BSButton = buttons.First(Function(b) b.Text = "提交试卷")
         Dim leave As BSButton = buttons.First(Function(b) b.Text = "退出")
         Using Host(sheet)
-            Assert.Equal(1, Answer("取消", Sub() submit.PerformClick()))
-            Assert.Equal(1, Answer("取消", Sub() leave.PerformClick()))
+            Assert.Equal(1, Answer(Of DBoxGO)("取消", Sub() submit.PerformClick()))
+            Assert.Equal(1, Answer(Of DBoxGO)("取消", Sub() leave.PerformClick()))
             Assert.Empty(events)
-            Assert.Equal(1, Answer("确定", Sub() submit.PerformClick()))
+            Assert.Equal(1, Answer(Of DBoxGO)("确定", Sub() submit.PerformClick()))
             Assert.Equal({"click", "ok 3"}, events.ToArray())
             Assert.True(right.BSIsShowDaAn AndAlso partly.BSIsShowDaAn)
             Assert.Equal("  得分：3", Countdown(sheet).BSTextRight)
-            Assert.Equal(1, Answer("确定", Sub() leave.PerformClick()))
+            Assert.Equal(1, Answer(Of DBoxGO)("确定", Sub() leave.PerformClick()))
             Assert.Equal("back", events.Last())
         End Using
     End Sub
@@ -349,9 +350,9 @@ Public Class DBoxGOTests
     Public Sub ConfirmGivesOkAndCancelGivesCancel()
         Using owner As Form = Host()
             Dim result As DialogResult
-            Answer("确定", Sub() result = New DBoxGO("标题", "内容").ShowDialog(owner))
+            Answer(Of DBoxGO)("确定", Sub() result = New DBoxGO("标题", "内容").ShowDialog(owner))
             Assert.Equal(DialogResult.OK, result)
-            Answer("取消", Sub() result = New DBoxGO("标题", "内容").ShowDialog(owner))
+            Answer(Of DBoxGO)("取消", Sub() result = New DBoxGO("标题", "内容").ShowDialog(owner))
             Assert.Equal(DialogResult.Cancel, result)
         End Using
     End Sub

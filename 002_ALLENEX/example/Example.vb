@@ -114,6 +114,33 @@ Module Example
         AddHandler buzz.Click, Sub() Say("BSMusic.Errorduang=" & ALLENEX.BSMusic.Errorduang())
         form.Controls.Add(buzz)
 
+        Dim notice As New Button With {.Text = "DBoxTS", .Location = New Point(820, 200), .Width = 100}
+        AddHandler notice.Click, Sub() Say("DBoxTS.ShowDialog=" & New ALLENEX.DBoxTS("提示通知", "DBoxTS 的提示内容").ShowDialog(form).ToString())
+        form.Controls.Add(notice)
+        Dim toast As New Button With {.Text = "BSmsgbox", .Location = New Point(820, 230), .Width = 100}
+        AddHandler toast.Click, Sub()
+                                    Dim message As New ALLENEX.BSmsgbox
+                                    message.SetImgAndTxt(Flat(Color.SeaGreen, 32, 32), "保存成功")
+                                    AddHandler message.FormClosed, Sub() Say("BSmsgbox closed")
+                                    message.Show(form)
+                                    Say("BSmsgbox shown")
+                                End Sub
+        form.Controls.Add(toast)
+        Dim loading As New Button With {.Text = "LoadingForm", .Location = New Point(820, 260), .Width = 100}
+        AddHandler loading.Click, Sub()
+                                      Dim wait As New ALLENEX.LoadingForm("加载中 请稍后...")
+                                      Dim timer As New Timer With {.Interval = 3000}
+                                      AddHandler timer.Tick, Sub()
+                                                                 timer.Stop()
+                                                                 wait.Close()
+                                                             End Sub
+                                      AddHandler wait.FormClosed, Sub() Say("LoadingForm closed")
+                                      wait.Show(form)
+                                      timer.Start()
+                                      Say("LoadingForm shown")
+                                  End Sub
+        form.Controls.Add(loading)
+
         AddHandler form.Shown, Sub() Say("shown")
         Application.Run(form)
     End Sub
