@@ -141,6 +141,10 @@ Module Example
                                   End Sub
         form.Controls.Add(loading)
 
+        Dim range As New ALLENEX.BSTimeForm(Date.Today, Date.Today.AddMonths(1)) With {.Location = New Point(500, 390)}
+        AddHandler range.BSGetDatetime, Sub(qishi As Date, jieshu As Date) Say("BSTimeForm.BSGetDatetime " & qishi.ToString("yyyy-MM-dd HH:mm:ss") & " - " & jieshu.ToString("yyyy-MM-dd HH:mm:ss"))
+        form.Controls.Add(range)
+
         AddHandler form.Shown, Sub() Say("shown")
         Application.Run(form)
     End Sub

@@ -2,7 +2,7 @@ Namespace ALLENEX
 Partial Public Class BSTimeForm
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub BSTimeForm_Load(sender As Object, e As EventArgs)
+    Private Sub BSTimeForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Timer1.Start()
     End Sub
     ''' <summary>

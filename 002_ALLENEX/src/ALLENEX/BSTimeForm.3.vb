@@ -169,7 +169,7 @@ Partial Public Class BSTimeForm
 			'绘制背景.
 			Dim path As GraphicsPath = New GraphicsPath()
 			'定义高光范围. 以鼠标位置为中心.
-			path.AddEllipse(Me._mMousPosit.X - Me.Width / 2, Me._mMousPosit.Y - Me.Height / 2, Me.Width, Me.Height)
+			path.AddEllipse(CSng(Me._mMousPosit.X - Me.Width / 2), CSng(Me._mMousPosit.Y - Me.Height / 2), Me.Width, Me.Height)
 			'创建画刷.
 			Dim pthGrBrush As New PathGradientBrush(path)
 			'设置渐变中心点颜色值, 当然可以设置颜色也可以
@@ -178,7 +178,7 @@ Partial Public Class BSTimeForm
 			'设置渐变边缘颜色值, 设置一个边缘颜色, 可以设置的为一组.
 			pthGrBrush.SurroundColors = colors
 			'在这里即为填充圆形高光.
-			g.FillEllipse(pthGrBrush, Me._mMousPosit.X - Me.Width / 2, Me._mMousPosit.Y - Me.Height / 2, Me.Width, Me.Height)
+			g.FillEllipse(pthGrBrush, CSng(Me._mMousPosit.X - Me.Width / 2), CSng(Me._mMousPosit.Y - Me.Height / 2), Me.Width, Me.Height)
 		End If
 		' The inner fill sits inside the border. It is offset by half the width using integer
 		' division, shrunk by the width minus 1, and given half the corner radius. With LineLand 3

@@ -72,8 +72,8 @@ Partial Public Class BSTimeForm
                 Try
                     If TypeOf ctr Is BSMPanel Then
                         Dim m As BSMPanel = DirectCast(ctr, BSMPanel)
-                        ' This only sets the focus on the matching cell. Nothing here clears the
-                        ' focus on other cells.
+                        ' Setting the focus on the matching cell clears it on the other cells of
+                        ' the same panel.
                         If m.BSNumber = QiShiTime.Day Then
                             m.IsFocus = True
                         End If
@@ -215,17 +215,15 @@ Partial Public Class BSTimeForm
         BsmPanel28.MouseClick, _
         BsmPanel27.MouseClick, _
         BsmPanel26.MouseClick, _
-        BsmPanel25.MouseClick
+        BsmPanel25.MouseClick, _
+        BsmPanel22.MouseClick, BsmPanel23.MouseClick, BsmPanel24.MouseClick, BsmPanel29.MouseClick, BsmPanel30.MouseClick, BsmPanel31.MouseClick, BsmPanel32.MouseClick, BsmPanel33.MouseClick, BsmPanel34.MouseClick, BsmPanel35.MouseClick, BsmPanel36.MouseClick, BsmPanel37.MouseClick, BsmPanel38.MouseClick, BsmPanel39.MouseClick, BsmPanel40.MouseClick, BsmPanel41.MouseClick, BsmPanel42.MouseClick, BsmPanel43.MouseClick, BsmPanel44.MouseClick, BsmPanel45.MouseClick
         ' This moves to the clicked day in the same month and keeps the time. If the day is 10 and
         ' cell 3 is clicked, it adds -7 days.
         QiShiTime = QiShiTime.AddDays(sender.BSNumber - QiShiTime.Day)
         RaiseEvent BSGetDatetime(QiShiTime, JieShuTime)
     End Sub
 
-    ''' <summary>
-    ''' There is no Handles clause, so this runs only when attached with AddHandler.
-    ''' </summary>
-    Private Sub BsmPanel46_MouseClick(sender As BSMPanel, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub BsmPanel46_MouseClick(sender As BSMPanel, e As System.Windows.Forms.MouseEventArgs) Handles BsmPanel46.MouseClick, BsmPanel47.MouseClick, BsmPanel48.MouseClick, BsmPanel49.MouseClick, BsmPanel50.MouseClick, BsmPanel51.MouseClick, BsmPanel52.MouseClick, BsmPanel53.MouseClick, BsmPanel54.MouseClick, BsmPanel55.MouseClick, BsmPanel56.MouseClick, BsmPanel57.MouseClick, BsmPanel58.MouseClick, BsmPanel59.MouseClick, BsmPanel60.MouseClick, BsmPanel61.MouseClick, BsmPanel62.MouseClick, BsmPanel63.MouseClick, BsmPanel64.MouseClick, BsmPanel65.MouseClick, BsmPanel66.MouseClick, BsmPanel67.MouseClick, BsmPanel68.MouseClick, BsmPanel69.MouseClick, BsmPanel70.MouseClick, BsmPanel71.MouseClick, BsmPanel72.MouseClick, BsmPanel73.MouseClick, BsmPanel74.MouseClick, BsmPanel75.MouseClick, BsmPanel76.MouseClick
         JieShuTime = JieShuTime.AddDays(sender.BSNumber - JieShuTime.Day)
         RaiseEvent BSGetDatetime(QiShiTime, JieShuTime)
     End Sub
@@ -239,7 +237,8 @@ Partial Public Class BSTimeForm
               BsmPanel16.DoubleClick, _
               BsmPanel28.DoubleClick, _
               BsmPanel27.DoubleClick, _
-              BsmPanel26.DoubleClick
+              BsmPanel26.DoubleClick, _
+              BsmPanel22.DoubleClick, BsmPanel23.DoubleClick, BsmPanel24.DoubleClick, BsmPanel25.DoubleClick, BsmPanel29.DoubleClick, BsmPanel30.DoubleClick, BsmPanel31.DoubleClick, BsmPanel32.DoubleClick, BsmPanel33.DoubleClick, BsmPanel34.DoubleClick, BsmPanel35.DoubleClick, BsmPanel36.DoubleClick, BsmPanel37.DoubleClick, BsmPanel38.DoubleClick, BsmPanel39.DoubleClick, BsmPanel40.DoubleClick, BsmPanel41.DoubleClick, BsmPanel42.DoubleClick, BsmPanel43.DoubleClick, BsmPanel44.DoubleClick, BsmPanel45.DoubleClick
         ' The event is raised before Dispose, so handlers read the final range while the control
         ' still exists.
         QiShiTime = QiShiTime.AddDays(sender.BSNumber - QiShiTime.Day)
@@ -247,7 +246,7 @@ Partial Public Class BSTimeForm
         Me.Dispose()
     End Sub
 
-    Private Sub BsmPanel46_DoubleClick(sender As BSMPanel, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub BsmPanel46_DoubleClick(sender As BSMPanel, e As System.Windows.Forms.MouseEventArgs) Handles BsmPanel46.DoubleClick, BsmPanel47.DoubleClick, BsmPanel48.DoubleClick, BsmPanel49.DoubleClick, BsmPanel50.DoubleClick, BsmPanel51.DoubleClick, BsmPanel52.DoubleClick, BsmPanel53.DoubleClick, BsmPanel54.DoubleClick, BsmPanel55.DoubleClick, BsmPanel56.DoubleClick, BsmPanel57.DoubleClick, BsmPanel58.DoubleClick, BsmPanel59.DoubleClick, BsmPanel60.DoubleClick, BsmPanel61.DoubleClick, BsmPanel62.DoubleClick, BsmPanel63.DoubleClick, BsmPanel64.DoubleClick, BsmPanel65.DoubleClick, BsmPanel66.DoubleClick, BsmPanel67.DoubleClick, BsmPanel68.DoubleClick, BsmPanel69.DoubleClick, BsmPanel70.DoubleClick, BsmPanel71.DoubleClick, BsmPanel72.DoubleClick, BsmPanel73.DoubleClick, BsmPanel74.DoubleClick, BsmPanel75.DoubleClick, BsmPanel76.DoubleClick
         JieShuTime = JieShuTime.AddDays(sender.BSNumber - JieShuTime.Day)
         RaiseEvent BSGetDatetime(QiShiTime, JieShuTime)
         Me.Dispose()
