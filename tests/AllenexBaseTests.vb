@@ -175,6 +175,8 @@ Public Class TextEditTests
         Assert.Equal("5.00", box.Text)
         box.Text = "5.129"
         Assert.Equal("5.12", box.Text)
+        box.Text = "5.1"
+        Assert.Equal("5.10", box.Text)
         box.Text = ""
         Assert.Equal("0.00", box.Text)
     End Sub

@@ -25,7 +25,7 @@ Module Example
         c.BSFenZhi = score
         c.BSLouXuanFenZhi = 1
         c.BSJieXi = "The reference answer is " & answer & "."
-        AddHandler c.XieRuDaAn, Sub(id As Integer, da As Integer, xiao As Integer, daan As String) Say("BSDanXuanRichPanel.XieRuDaAn " & id & " " & daan & " score=" & c.BSHuoDeFenShu)
+        AddHandler c.XieRuDaAn, Sub(id As Integer, da As Integer, xiao As Integer, daan As String) Say("BSDanXuanRichPanel.XieRuDaAn " & id & " " & daan)
         AddHandler c.JiuCuo, Sub(id As Integer, da As Integer, xiao As Integer) Say("BSDanXuanRichPanel.JiuCuo " & id)
         Return c
     End Function
@@ -110,6 +110,7 @@ Module Example
         form.Controls.Add(cards)
         For Each c As DalnoNix.BSDanXuanRichPanel In {one, multiple}
             Dim tile As New DalnoNix.BSDanXuanButton With {.Size = New Size(35, 20), .BSText = c.BSTiHao.ToString(), .BSDanXuanRichPanel = c}
+            c.BSDanXuanButton = tile
             AddHandler tile.Click, Sub() Say("BSDanXuanButton.Click " & tile.BSText)
             sheet.AddBSDanXuanButton(tile)
         Next

@@ -38,9 +38,8 @@ Namespace ALLENEX
                 Dim idx As Integer = value.IndexOf(".")
                 If idx <> -1 Then
                     If value.Length - idx < 3 Then
-                        ' The substring length equals value.Length, so one or zero decimals are
-                        ' kept unchanged, e.g. "5.1" stays "5.1".
-                        MyBase.Text = value.Substring(0, idx + (value.Length - idx))
+                        ' One or zero decimals are padded with zeros: "5.1" becomes "5.10".
+                        MyBase.Text = value.PadRight(idx + 3, "0"c)
                     Else
                         ' Extra decimals are cut, not rounded: "5.129" becomes "5.12".
                         MyBase.Text = value.Substring(0, idx + 3)
