@@ -2,6 +2,14 @@ Imports ALLENEX
 Imports ALLENEX.BS.CG.WindowUI
 
 Public Class BSDataGridViewTests
+    Private Class Probe
+        Inherits BSDataGridView
+        Sub Drop(ByVal row As DataGridViewRow, ByVal target As Integer)
+            Dim p As Point = PointToScreen(GetRowDisplayRectangle(target, False).Location + New Size(5, 5))
+            OnDragDrop(New DragEventArgs(New DataObject(row), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move))
+        End Sub
+    End Class
+
     Private Shared Function Table() As DataTable
         Dim t As New DataTable
         t.Columns.Add("clo_id", GetType(Long))
@@ -28,6 +36,8 @@ Public Class BSDataGridViewTests
                                     End Sub
         Using Host(grid)
             Assert.Equal("clo_checked", grid.Columns(0).Name)
+            grid.BSReverseSelect()
+            Assert.All(grid.Rows.Cast(Of DataGridViewRow)(), Sub(r) Assert.Equal(True, r.Cells("clo_checked").Value))
             grid.BSAllSelect()
             Assert.Equal({True, True, True, True}, Ticks(grid))
             grid.Rows(1).Cells("clo_checked").Value = False
@@ -37,6 +47,24 @@ Public Class BSDataGridViewTests
             grid.BSDelete()
             Assert.Equal({40L, 30L, 10L}, deleted.ToArray())
             Assert.Equal(1, grid.Rows.Count)
+            Assert.True(grid.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DraggingARowMovesItsDataOnABoundGrid()
+        Dim t As DataTable = Table()
+        Dim grid As New Probe With {.BSShowCheck = True, .Size = New Size(400, 200), .BSTuoDongRow = True}
+        grid.BSTableStyle = BSDataGridView.TableStyle.Ddefault
+        grid.BSAddSetData(t)
+        Dim ids = Function() t.Rows.Cast(Of DataRow)().Select(Function(r) CLng(r("clo_id"))).ToArray()
+        Using Host(grid)
+            grid.Drop(grid.Rows(0), 2)
+            Assert.Equal({20L, 30L, 10L, 40L}, ids())
+            Assert.Equal("row 1", grid.Rows(2).Cells("name").Value)
+            Assert.True(grid.Rows(2).Selected)
+            grid.Drop(grid.Rows(3), 0)
+            Assert.Equal({40L, 20L, 30L, 10L}, ids())
         End Using
     End Sub
 
@@ -155,7 +183,8 @@ Public Class TextEditTests
             Assert.True(box.Paste())
             Assert.Equal("12", box.Text)
             Clipboard.SetText("3")
-            Assert.False(box.Paste())
+            Assert.True(box.Paste())
+            Assert.Equal("123", box.Text)
         End Using
     End Sub
 
@@ -166,6 +195,16 @@ Public Class TextEditTests
         Assert.Equal("-", box.Text)
         box.Leave()
         Assert.Equal("", box.Text)
+    End Sub
+
+    <Fact>
+    Public Sub NothingClearsTheText()
+        Dim whole As New TextEdit With {.InputType = TextEdit.EditType.BSInteger, .Text = "12"}
+        whole.Text = Nothing
+        Assert.Equal("", whole.Text)
+        Dim money As New TextEdit With {.InputType = TextEdit.EditType.BSCurrency}
+        money.Text = Nothing
+        Assert.Equal("0.00", money.Text)
     End Sub
 
     <Fact>

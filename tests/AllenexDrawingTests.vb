@@ -24,6 +24,22 @@ Public Class BSButtonEXBTests
             Assert.True(Same(face(), Color.FromArgb(85, 152, 208), 3))
             button.Hover(False)
             Assert.True(Same(face(), Color.FromArgb(65, 132, 188), 3))
+            Dim clip As Region = button.Region
+            button.Refresh()
+            Assert.Same(clip, button.Region)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SpaceRaisesClickOnce()
+        Dim button As New BSButtonEXB
+        Dim clicks As Integer = 0
+        AddHandler button.Click, Sub() clicks += 1
+        Using Host(button)
+            button.Focus()
+            Send(button, &H100, Keys.Space, 1)
+            Send(button, &H101, Keys.Space, 1)
+            Assert.Equal(1, clicks)
         End Using
     End Sub
 
@@ -45,6 +61,12 @@ Public Class BSButtonEXBTests
             Assert.Equal(0, Count(b, New Rectangle(20, 5, 30, 30), lime))
             Assert.True(Count(b, New Rectangle(140, 5, 40, 30), lime) > 150)
             Assert.True(Count(b, New Rectangle(5, 0, 50, 60), dark) > 10)
+        End Using
+        Dim plain As New BSButtonEXB With {.Text = "", .BSmText = "WWWW"}
+        plain.BSColorMode = BSButtonEXB.BSCOLORTYPR.BLUE
+        plain.BSDefaultTxtColor = Color.Black
+        Using Host(plain)
+            Assert.True(Count(Snapshot(plain), New Rectangle(0, 19, 100, 9), dark) > 5)
         End Using
     End Sub
 End Class
@@ -70,6 +92,9 @@ Public Class BSCheckBoxEXTests
             Assert.False(box.BSCheck)
             Assert.Equal(2, changes)
             Assert.True(knobAt(12))
+            Dim clip As Region = box.Region
+            box.Refresh()
+            Assert.Same(clip, box.Region)
         End Using
     End Sub
 End Class
@@ -97,12 +122,28 @@ Public Class AllenexBSPanelTests
     Public Sub MouseLeaveOnlyWhenThePointerLeavesThePanelAndItsChildren()
         AssertLeavesOnlyWhenOutside(New BSPanel)
     End Sub
+
+    <Fact>
+    Public Sub DesignerKeepsRadiusAndBorderWidthOffTheirStartValues()
+        BSPanelTests.AssertDesignerDefaultsAreTheStartValues(New BSPanel)
+    End Sub
 End Class
 
 Public Class BSTextBoxEXTests
     Private Shared Function Inner(ByVal box As BSTextBoxEX) As Control
         Return box.Controls(0)
     End Function
+
+    <Fact>
+    Public Sub CornerRadiusClipsOnceAndNotOnEveryPaint()
+        Dim box As New BSTextBoxEX With {.BSCornerRadius = 6}
+        Using Host(box)
+            Dim clip As Region = box.Region
+            Assert.NotNull(clip)
+            box.Refresh()
+            Assert.Same(clip, box.Region)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub RefusesCharactersInvalidForItsType()

@@ -39,6 +39,17 @@ Public Class BSTimeFormTests
     End Sub
 
     <Fact>
+    Public Sub HighlightFrameOffIsKeptByTheDesigner()
+        Dim p As New BSTimeForm(#1/31/2023#, #1/31/2023#)
+        Dim frame As ComponentModel.PropertyDescriptor = ComponentModel.TypeDescriptor.GetProperties(p)("Highlightframe")
+        Assert.False(frame.ShouldSerializeValue(p))
+        p.Highlightframe = False
+        Assert.True(frame.ShouldSerializeValue(p))
+        frame.ResetValue(p)
+        Assert.True(p.Highlightframe)
+    End Sub
+
+    <Fact>
     Public Sub ArrowsAndWheelMoveYearOrMonth()
         Dim p As BSTimeForm = Picker(#1/31/2023#, #1/31/2023#)
         Using Host(p)

@@ -47,6 +47,7 @@ Public Class CollapsibleSplitterDesignerTests
         Dim designer As New BS_CollapsibleSplitter.CollapsibleSplitterDesigner()
         Dim properties As New Hashtable From {{"BackgroundImage", 1}, {"BackgroundImageLayout", 2}, {"Image", 3}, {"Text", 4}}
         CType(designer, IDesignerFilter).PreFilterProperties(properties)
-        Assert.Equal(New String() {"Text"}, properties.Keys.Cast(Of String)().ToArray())
+        ' Locked comes from the base ControlDesigner's own filtering.
+        Assert.Equal(New String() {"Locked", "Text"}, properties.Keys.Cast(Of String)().OrderBy(Function(k) k).ToArray())
     End Sub
 End Class

@@ -46,6 +46,24 @@ Public Class BSPanelTests
     Public Sub MouseLeaveOnlyWhenThePointerLeavesThePanelAndItsChildren()
         AssertLeavesOnlyWhenOutside(New BSPanel)
     End Sub
+
+    <Fact>
+    Public Sub DesignerKeepsRadiusAndBorderWidthOffTheirStartValues()
+        AssertDesignerDefaultsAreTheStartValues(New BSPanel)
+    End Sub
+
+    ''' <summary>设计器只在值不同于默认值时保存: 圆角 8 与边框 1 要保存, 重置回到起始的 1 与 0.</summary>
+    Friend Shared Sub AssertDesignerDefaultsAreTheStartValues(ByVal panel As Object)
+        Dim properties = ComponentModel.TypeDescriptor.GetProperties(panel)
+        For Each pair In {Tuple.Create("CornerRadius", 8, 1), Tuple.Create("BorderWidth", 1, 0)}
+            Dim p As ComponentModel.PropertyDescriptor = properties(pair.Item1)
+            Assert.False(p.ShouldSerializeValue(panel), pair.Item1)
+            p.SetValue(panel, pair.Item2)
+            Assert.True(p.ShouldSerializeValue(panel), pair.Item1)
+            p.ResetValue(panel)
+            Assert.Equal(pair.Item3, p.GetValue(panel))
+        Next
+    End Sub
 End Class
 
 Public Class BSImgAutoButtonTests
@@ -190,6 +208,23 @@ Public Class SelectableButtonTests
             Assert.Equal({False, True, True}, {ico1.IsJiaoDian, ico2.IsJiaoDian, top1.IsJiaoDian})
             top2.IsJiaoDian = True
             Assert.Equal({False, True, False, True}, {ico1.IsJiaoDian, ico2.IsJiaoDian, top1.IsJiaoDian, top2.IsJiaoDian})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub LeavingFadesBackToAColourWithAZeroChannel()
+        Dim top As New BSImgTopTxtButton With {.Location = New Point(10, 10), .Size = New Size(87, 78), .BSText = ""}
+        top.BSBackColor = Color.FromArgb(0, 128, 255)
+        Dim background = Function() Snapshot(top).GetPixel(70, 40).ToArgb()
+        Using Host(top)
+            PointAt(top, 400, 300)
+            Assert.Equal(Color.FromArgb(0, 128, 255).ToArgb(), background())
+            PointAt(top, 70, 40)
+            Wait(300)
+            Assert.NotEqual(Color.FromArgb(0, 128, 255).ToArgb(), background())
+            PointAt(top, 400, 300)
+            Wait(300)
+            Assert.Equal(Color.FromArgb(0, 128, 255).ToArgb(), background())
         End Using
     End Sub
 End Class

@@ -179,6 +179,14 @@ Public Class BSDanXuanRichTests
             Assert.False(first.BSChecked)
             Assert.Equal(4, changes)
         End Using
+        Dim box As New GroupBox With {.Size = New Size(350, 100)}
+        Dim one As New BSDanXuanRich With {.Top = 20}, two As New BSDanXuanRich With {.Top = 50}
+        box.Controls.AddRange({one, two})
+        Using Host(box)
+            ClickAt(one, 2, 10)
+            ClickAt(two, 2, 10)
+            Assert.Equal({False, True}, {one.BSChecked, two.BSChecked})
+        End Using
     End Sub
 End Class
 

@@ -45,10 +45,7 @@ Module Example
         AddHandler reverse.Click, Sub() grid.BSReverseSelect()
         form.Controls.Add(reverse)
         Dim delete As New Button With {.Text = "BSDelete", .Location = New Point(248, 200), .Width = 110}
-        AddHandler delete.Click, Sub()
-                                     grid.BSDelete()
-                                     grid.Enabled = True
-                                 End Sub
+        AddHandler delete.Click, Sub() grid.BSDelete()
         form.Controls.Add(delete)
 
         Dim currency As New ALLENEX.TextEdit With {.InputType = ALLENEX.TextEdit.EditType.BSCurrency, .Location = New Point(390, 12), .Width = 120}

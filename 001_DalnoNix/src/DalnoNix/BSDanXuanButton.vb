@@ -92,10 +92,9 @@ Public Class BSDanXuanButton
             ' parent. Clearing focus never restores a sibling.
             If value Then
                 Try
-                    ' Parent must be a Panel. With another container or no parent, the cast or
-                    ' loop throws, the outer Try swallows it, and other buttons keep their focus
-                    ' flag.
-                    Dim CC1 As Panel = Parent
+                    ' Any parent works. With no parent the loop throws, the outer Try swallows
+                    ' it, and other buttons keep their focus flag.
+                    Dim CC1 As Control = Parent
                     For Each ctrl As Control In CC1.Controls
                         Try
                             If TypeOf (ctrl) Is BSDanXuanButton Then
@@ -206,6 +205,8 @@ Public Class BSDanXuanButton
         Dim brush1 As New SolidBrush((BSTextColor))
 
         g.DrawString((BSText), (BSTextFont), brush1, rect1, format1)
+        brush1.Dispose()
+        format1.Dispose()
     End Sub
 
     Private Sub BSDanXuanButton_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick

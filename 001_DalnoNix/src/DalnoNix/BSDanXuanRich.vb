@@ -106,9 +106,9 @@ Public Class BSDanXuanRich
             BsRadioButton1.Checked = Not BsRadioButton1.Checked
             Try
                 If BSDanXuanOrDuoXuan Then
-                    ' Parent must be a Panel; otherwise the cast throws, the error is swallowed,
-                    ' and siblings stay checked.
-                    Dim CC1 As Panel = Me.Parent
+                    ' Any parent works. With no parent the loop throws, the error is swallowed,
+                    ' and nothing else changes.
+                    Dim CC1 As Control = Me.Parent
                     For Each ctrl As Control In CC1.Controls
                         Try
                             If TypeOf (ctrl) Is BSDanXuanRich Then

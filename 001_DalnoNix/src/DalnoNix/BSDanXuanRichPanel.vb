@@ -375,6 +375,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "G."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich7.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -403,6 +404,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "F."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich6.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -431,6 +433,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "E."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich5.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -460,6 +463,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "D."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich4.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -488,6 +492,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "C."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich3.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -516,6 +521,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "B."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich2.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -544,6 +550,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectedText = "A."
                     myRichTextBox.SelectAll()
                     BsDanXuanRich1.BSRTF = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 End If
             Catch ex As Exception
             End Try
@@ -594,6 +601,7 @@ Public Class BSDanXuanRichPanel
                     myRichTextBox.SelectAll()
 
                     RichTextBox1.Rtf = myRichTextBox.SelectedRtf
+                    myRichTextBox.Dispose()
                 Else
                     If BSXiaoTiXuHao >= 0 Then
                         RichTextBox1.Text = "    " & (BSXiaoTiXuHao + 1).ToString & "." & _BSTiMuRTF

@@ -500,7 +500,9 @@ Public Property BSDeFen() As Decimal
                 _BSIcoLocationHYMF.Offset(0, 0)
 
             End If
-            e.Graphics.DrawImage(My.Resources.VIP1, New Rectangle(_BSIcoLocationHYMF.X, _BSIcoLocationHYMF.Y, _BSIcoSizeHYMF.Width, _BSIcoSizeHYMF.Height))
+            Using vip As Bitmap = My.Resources.VIP1
+                e.Graphics.DrawImage(vip, New Rectangle(_BSIcoLocationHYMF.X, _BSIcoLocationHYMF.Y, _BSIcoSizeHYMF.Width, _BSIcoSizeHYMF.Height))
+            End Using
         End If
 
         Dim _rundisZhuangTai = 5
@@ -652,9 +654,9 @@ Public Property BSDeFen() As Decimal
         If BSColorB > Me.BSBackColor.B Then
             BSColorB = Me.BSBackColor.B
         End If
-        ' Stops as soon as any one channel is back at BSBackColor. All channels move by the same
-        ' step, so with no channel clamped at 0 they return in the same tick.
-        If (Me.BSBackColor.R - BSColorR <= 0 Or Me.BSBackColor.G - BSColorG <= 0 Or Me.BSBackColor.B - BSColorB <= 0) Then
+        ' Stops once every channel is back at BSBackColor, also when one was clamped at 0 on the
+        ' way in and so returned early.
+        If (Me.BSBackColor.R - BSColorR <= 0 And Me.BSBackColor.G - BSColorG <= 0 And Me.BSBackColor.B - BSColorB <= 0) Then
             Me.likai.Enabled = False
         Else
             If BSColorR = Me.BSBackColor.R And BSColorG = Me.BSBackColor.G And BSColorB = Me.BSBackColor.B Then

@@ -54,9 +54,9 @@ Public Class BSIcoAndTxtButton
                 jinru.Enabled = True
                 likai.Enabled = False
                 Try
-                    ' This works only when the parent is a UserControl. Any other parent throws
-                    ' here, the exception is swallowed, and other buttons keep their focus.
-                    Dim _ParentForm As UserControl = DirectCast(Parent, UserControl)
+                    ' This works in any parent. With no parent the loop throws here, the exception
+                    ' is swallowed, and no other button changes.
+                    Dim _ParentForm As Control = Parent
                     For Each contol_ As Control In _ParentForm.Controls
                         Try
                             If (TypeOf contol_ Is BSIcoAndTxtButton) Then
@@ -280,6 +280,8 @@ Public Class BSIcoAndTxtButton
     End Sub
 
     Private Sub BSNavigationButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.MouseLeave
+        ' A focused button keeps its highlight.
+        If IsJiaoDian Then Return
         jinru.Enabled = False
         likai.Enabled = True
     End Sub
@@ -307,6 +309,7 @@ Public Class BSIcoAndTxtButton
             ' The start and end colours are the same, so the gradient brush gives a solid fill.
             Dim lgbg As New Drawing2D.LinearGradientBrush(rect, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
             e.Graphics.FillRectangle(lgbg, rect)
+            lgbg.Dispose()
             Dim r2 As New Rectangle(20, 20, 20, 20)
             DALNONIXWin.ImageDrawRect.DrawRect(e.Graphics, My.Resources.dalnonix_skin, Me.ClientRectangle, Rectangle.FromLTRB(r2.X, r2.Y, r2.Width, r2.Height), 1, 1)
         Else
@@ -314,6 +317,7 @@ Public Class BSIcoAndTxtButton
             Dim rect As New Rectangle(0, 0, Width, Height)
             Dim lgbg As New Drawing2D.LinearGradientBrush(rect, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
             e.Graphics.FillRectangle(lgbg, rect)
+            lgbg.Dispose()
         End If
         Dim bsSize As Size = BSIcoSize
         If (_BSIcoImage IsNot Nothing) Then
@@ -343,6 +347,8 @@ Public Class BSIcoAndTxtButton
         Dim bru_word As New SolidBrush(BSTextColor)
         '画字
         e.Graphics.DrawString(BSText, BSTextFont, bru_word, rect2, semf)
+        bru_word.Dispose()
+        semf.Dispose()
         If (BSShowSegmentingLineLeft) Then
             ' Line length as a share of the height. Height 39 at 50% gives 19.5, which rounds to
             ' 20. The line then runs from y 10 to y 30. A value of 0% draws no line.
@@ -352,6 +358,7 @@ Public Class BSIcoAndTxtButton
                 Dim cy As New Point(0, (Height - cd) / 2 + cd)
                 Dim pe As New Pen(BSSegmentingLineColor, 1)
                 e.Graphics.DrawLine(pe, cx, cy)
+                pe.Dispose()
             End If
         End If
         If (BSShowSegmentingLineRight) Then
@@ -363,6 +370,7 @@ Public Class BSIcoAndTxtButton
                 Dim cy As New Point(Width - 1, (Height - cd) / 2 + cd)
                 Dim pe As New Pen(BSSegmentingLineColor, 1)
                 e.Graphics.DrawLine(pe, cx, cy)
+                pe.Dispose()
             End If
         End If
         If (BSFrameTop) Then
@@ -370,24 +378,28 @@ Public Class BSIcoAndTxtButton
             Dim cy As New Point(Width - 1, 0)
             Dim pe As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(pe, cx, cy)
+            pe.Dispose()
         End If
         If (BSFrameButton) Then
             Dim cx As New Point(0, Height - 1)
             Dim cy As New Point(Width - 1, Height - 1)
             Dim pe As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(pe, cx, cy)
+            pe.Dispose()
         End If
         If (BSFrameLeft) Then
             Dim cx As New Point(0, 0)
             Dim cy As New Point(0, Height - 1)
             Dim pe As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(pe, cx, cy)
+            pe.Dispose()
         End If
         If (BSFrameRight) Then
             Dim cx As New Point(Width - 1, 0)
             Dim cy As New Point(Width - 1, Height - 1)
             Dim pe As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(pe, cx, cy)
+            pe.Dispose()
         End If
     End Sub
 
@@ -413,8 +425,8 @@ Public Class BSIcoAndTxtButton
     End Sub
 
     ''' <summary>
-    ''' Each tick adds 2, capped at the base. It stops as soon as any one channel is back at its
-    ''' base value.
+    ''' Each tick adds 2, capped at the base. It stops once every channel is back at its base
+    ''' value.
     ''' </summary>
     Private Sub likai_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles likai.Tick
         BSColorR = BSColorR + BSColorLong
@@ -423,7 +435,7 @@ Public Class BSIcoAndTxtButton
         If BSColorG > BSBackColor.G Then : BSColorG = BSBackColor.G : End If
         BSColorB = BSColorB + BSColorLong
         If BSColorB > BSBackColor.B Then : BSColorB = BSBackColor.B : End If
-        If (BSBackColor.R - BSColorR <= 0 Or BSBackColor.G - BSColorG <= 0 Or BSBackColor.B - BSColorB <= 0) Then
+        If (BSBackColor.R - BSColorR <= 0 And BSBackColor.G - BSColorG <= 0 And BSBackColor.B - BSColorB <= 0) Then
             likai.Enabled = False
         ElseIf ((BSColorR = BSBackColor.R) And (BSColorG = BSBackColor.G) And (BSColorB = BSBackColor.B)) Then
             likai.Enabled = False

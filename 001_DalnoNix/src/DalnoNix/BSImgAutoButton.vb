@@ -165,6 +165,7 @@ Public Class BSImgAutoButton : Inherits BSPanel
             ' Matrix33 scales alpha, so BSpacity is the icon's opacity from 0 to 1.
             btImageAttr.SetColorMatrix(New Imaging.ColorMatrix With {.Matrix33 = BSpacity})
             g.DrawImage(BSIcoImageLeft, New Rectangle(p.X, p.Y, BSIcoSizeLeft.Width, BSIcoSizeLeft.Height), 0, 0, BSIcoImageLeft.Width, BSIcoImageLeft.Height, GraphicsUnit.Pixel, btImageAttr)
+            btImageAttr.Dispose()
         End If
     End Sub
 

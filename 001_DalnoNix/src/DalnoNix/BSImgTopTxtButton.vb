@@ -66,10 +66,9 @@ Public Class BSImgTopTxtButton
                 jinru.Enabled = True
                 likai.Enabled = False
                 Try
-                    ' Siblings are only cleared when the parent is a UserControl. Any other
-                    ' parent, or no parent, raises an exception here that is swallowed, so no
-                    ' other control is changed.
-                    Dim Temp As UserControl = Me.Parent
+                    ' Siblings are cleared in any parent. With no parent, the loop raises an
+                    ' exception here that is swallowed, so no other control is changed.
+                    Dim Temp As Control = Me.Parent
                     For Each TempC As Control In Temp.Controls
                         Try
                             If TypeOf TempC Is BSImgTopTxtButton Then
@@ -288,7 +287,7 @@ Public Class BSImgTopTxtButton
     End Sub
 
     ''' <summary>
-    ''' MouseLeave always starts the fade back, even while IsJiaoDian is True.
+    ''' MouseLeave starts the fade back, except while IsJiaoDian is True.
     ''' </summary>
     Private Sub BSNavigationButton_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         jinru.Enabled = True
@@ -296,6 +295,7 @@ Public Class BSImgTopTxtButton
     End Sub
 
     Private Sub BSNavigationButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+        If IsJiaoDian Then Return
         jinru.Enabled = False
         likai.Enabled = True
     End Sub
@@ -310,9 +310,10 @@ Public Class BSImgTopTxtButton
 #End Region
 #Region "方法"
     Private Function GetTXTSize(ByVal str As String, ByVal myfont As Font) As SizeF
-        Dim g As Graphics = Me.CreateGraphics()
-        Dim mysf As SizeF = g.MeasureString(str, myfont)
-        Return mysf
+        Using g As Graphics = Me.CreateGraphics()
+            Dim mysf As SizeF = g.MeasureString(str, myfont)
+            Return mysf
+        End Using
     End Function
     Private Sub BSNavigationButton_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
@@ -327,6 +328,7 @@ Public Class BSImgTopTxtButton
             Dim myRec1 As Rectangle = New Rectangle(4, 4, Me.Width - 8, Me.Height - 8)
             Dim myBrush3 As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(myRec1, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
             e.Graphics.FillRectangle(myBrush3, myRec1)
+            myBrush3.Dispose()
 
 
             Dim rectCropArea As New Rectangle(20, 20, 20, 20)
@@ -335,6 +337,7 @@ Public Class BSImgTopTxtButton
             Dim myRec2 As Rectangle = New Rectangle(0, 0, Me.Width, Me.Height)
             Dim myBrush4 As Drawing2D.LinearGradientBrush = New Drawing2D.LinearGradientBrush(myRec2, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
             e.Graphics.FillRectangle(myBrush4, myRec2)
+            myBrush4.Dispose()
         End If
         ''内容
         Dim icoSize As System.Drawing.Size = BSIcoSize
@@ -366,6 +369,8 @@ Public Class BSImgTopTxtButton
         drawFormat.LineAlignment = StringAlignment.Center
         Dim fontbr As New SolidBrush(BSTextColor)
         e.Graphics.DrawString(BSText, Me.BSTextFont, fontbr, mybiaozhundiyubk, drawFormat)
+        fontbr.Dispose()
+        drawFormat.Dispose()
 
         If Me.BSShowSegmentingLineLeft = True Then
             ' Line length is the given percentage of the height, centred vertically. For example,
@@ -378,6 +383,7 @@ Public Class BSImgTopTxtButton
 
                 Dim pen1 As Pen = New Pen(BSSegmentingLineColor, 1)
                 e.Graphics.DrawLine(pen1, P1, P2)
+                pen1.Dispose()
             End If
         End If
         If Me.BSShowSegmentingLineRight = True Then
@@ -389,6 +395,7 @@ Public Class BSImgTopTxtButton
                 Dim P2 As Point = New Point(Me.Width - 1, (Me.Height - myL) / 2 + myL)
                 Dim pen1 As Pen = New Pen(BSSegmentingLineColor, 1)
                 e.Graphics.DrawLine(pen1, P1, P2)
+                pen1.Dispose()
             End If
         End If
         ' The borders are drawn last so they lie over the background and the caption. They use the
@@ -398,24 +405,28 @@ Public Class BSImgTopTxtButton
             Dim P1 As Point = New Point(0, 0)
             Dim P2 As Point = New Point(Me.Width - 1, 0)
             e.Graphics.DrawLine(pen1, P1, P2)
+            pen1.Dispose()
         End If
         If BSFrameButton = True Then
             Dim pen1 As Pen = New Pen(BSSegmentingLineColor, 1)
             Dim P1 As Point = New Point(0, Me.Height - 1)
             Dim P2 As Point = New Point(Me.Width - 1, Me.Height - 1)
             e.Graphics.DrawLine(pen1, P1, P2)
+            pen1.Dispose()
         End If
         If BSFrameLeft = True Then
             Dim pen1 As Pen = New Pen(BSSegmentingLineColor, 1)
             Dim P1 As Point = New Point(0, 0)
             Dim P2 As Point = New Point(0, Me.Height - 1)
             e.Graphics.DrawLine(pen1, P1, P2)
+            pen1.Dispose()
         End If
         If BSFrameRight = True Then
             Dim pen1 As Pen = New Pen(BSSegmentingLineColor, 1)
             Dim P1 As Point = New Point(Me.Width - 1, 0)
             Dim P2 As Point = New Point(Me.Width - 1, Me.Height - 1)
             e.Graphics.DrawLine(pen1, P1, P2)
+            pen1.Dispose()
         End If
     End Sub
 
@@ -445,7 +456,7 @@ Public Class BSImgTopTxtButton
 
     ''' <summary>
     ''' Fade-out: every channel rises by BSColorLong per tick, clamped at the base colour. It stops
-    ''' once any one channel is back at its base value.
+    ''' once every channel is back at its base value.
     ''' </summary>
     Private Sub likai_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles likai.Tick
 
@@ -456,7 +467,7 @@ Public Class BSImgTopTxtButton
         BSColorB = BSColorB + BSColorLong
         If BSColorB > BSBackColor.B Then BSColorB = BSBackColor.B
 
-        If BSBackColor.R - BSColorR <= 0 Or BSBackColor.G - BSColorG <= 0 Or BSBackColor.B - BSColorB <= 0 Then
+        If BSBackColor.R - BSColorR <= 0 And BSBackColor.G - BSColorG <= 0 And BSBackColor.B - BSColorB <= 0 Then
             likai.Enabled = False
         ElseIf BSColorR = BSBackColor.R And BSColorG = BSBackColor.G And BSColorB = BSBackColor.B Then
 

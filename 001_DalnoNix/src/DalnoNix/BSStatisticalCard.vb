@@ -560,6 +560,7 @@ Partial Public Class BSStatisticalCard
         ' Label and value each subtract their own height, so their baselines line up even when the
         ' two heights differ.
         _TextRect = New Rectangle(BSOffset.Width, Height - BSLineHight - BSOffset.Height - _TextSize.Height - 10, _TextSize.Width, _TextSize.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorBottomtop1)
         g.DrawString(_TextBottomStrtop1, _TextFontBottomtop1, textBrush, _TextRect, _FontFormat)
         '获取值的宽度
@@ -571,6 +572,7 @@ Partial Public Class BSStatisticalCard
         Dim len As Integer = _TextSize.Width + _TextValueSize.Width + 10
         _TextSize = GetTXTSize(_TextBottomStrtop2, _TextFontBottomtop2)
         _TextRect = New Rectangle(BSOffset.Width + len, Height - BSLineHight - BSOffset.Height - _TextSize.Height - 10, _TextSize.Width, _TextSize.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorBottomtop2)
         g.DrawString(_TextBottomStrtop2, _TextFontBottomtop2, textBrush, _TextRect, _FontFormat)
         '获取值的宽度
@@ -584,9 +586,13 @@ Partial Public Class BSStatisticalCard
                 ' width + 5 + value width. It is fixed at 16x16, whatever BSIcoSize is, and
                 ' centred on the value's height. For a value 20 high, it drops (20 - 16) / 2 = 2
                 ' px; a value shorter than 16 moves it up instead.
-                g.DrawImage(My.Resources.dalnonix_ss_top, New Rectangle(BSOffset.Width + len + _TextSize.Width + _TextValueSize.Width + 5, Height - BSLineHight - BSOffset.Height - _TextValueSize.Height - 10 + (_TextValueSize.Height - 16) / 2, 16, 16))
+                Using arrow As Bitmap = My.Resources.dalnonix_ss_top
+                    g.DrawImage(arrow, New Rectangle(BSOffset.Width + len + _TextSize.Width + _TextValueSize.Width + 5, Height - BSLineHight - BSOffset.Height - _TextValueSize.Height - 10 + (_TextValueSize.Height - 16) / 2, 16, 16))
+                End Using
             Else
-                g.DrawImage(My.Resources.dalnonix_ss_botton, New Rectangle(BSOffset.Width + len + _TextSize.Width + _TextValueSize.Width + 5, Height - BSLineHight - BSOffset.Height - _TextValueSize.Height - 10 + (_TextValueSize.Height - 16) / 2, 16, 16))
+                Using arrow As Bitmap = My.Resources.dalnonix_ss_botton
+                    g.DrawImage(arrow, New Rectangle(BSOffset.Width + len + _TextSize.Width + _TextValueSize.Width + 5, Height - BSLineHight - BSOffset.Height - _TextValueSize.Height - 10 + (_TextValueSize.Height - 16) / 2, 16, 16))
+                End Using
             End If
         End If
 
@@ -595,6 +601,7 @@ Partial Public Class BSStatisticalCard
         _TextSize = GetTXTSize(_TextTopStr, _TextFontTop)
         ' The title's top is _TextTopHight + BSOffset.Height.
         _TextRect = New Rectangle(_BSOffset.Width, _TextTopHight + BSOffset.Height, _TextSize.Width, _TextSize.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorTop)
         g.DrawString(_TextTopStr, _TextFontTop, textBrush, _TextRect, _FontFormat)
         ' Stays 0x0 when there is no image, and then no icon is drawn.
@@ -602,17 +609,21 @@ Partial Public Class BSStatisticalCard
         If Not _BSIcoImage Is Nothing Then
             icoset = _BSIcoSize
             ' The icon is right-aligned, inset by BSOffset.Width, and centred on the title's
-            ' height around _TextTopHight. For example, an icon 32 high beside a title 20 high
-            ' with _TextTopHight 20 gives y = 20 - (32 - 20) / 2 = 14.
-            Dim p As Point = New Point(Width - icoset.Width - _BSOffset.Width, _TextTopHight - (icoset.Height - _TextSize.Height) / 2)
+            ' height around _TextTopHight + BSOffset.Height. For example, an icon 32 high beside a
+            ' title 20 high with _TextTopHight 20 and no offset gives y = 20 - (32 - 20) / 2 = 14.
+            Dim p As Point = New Point(Width - icoset.Width - _BSOffset.Width, _TextTopHight + _BSOffset.Height - (icoset.Height - _TextSize.Height) / 2)
             g.DrawImage(_BSIcoImage, New Rectangle(p.X, p.Y, icoset.Width, icoset.Height))
         End If
         '画第二段
         len = _TextSize.Height + 10
         _TextSize = GetTXTSize(_TextTopStrNumber, _TextFontTopNumber)
         _TextRect = New Rectangle(_BSOffset.Width, _TextTopHight + BSOffset.Height + len, _TextSize.Width, _TextSize.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorTopNumber)
         g.DrawString(_TextTopStrNumber, _TextFontTopNumber, textBrush, _TextRect, _FontFormat)
+        textBrush.Dispose()
+        _FontFormat.Dispose()
+        _MyPen.Dispose()
     End Sub
 
     ''' <summary>

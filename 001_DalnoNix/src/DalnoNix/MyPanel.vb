@@ -29,6 +29,11 @@ Public Class MyPanel
         MyBase.OnControlAdded(e)
     End Sub
 
+    Protected Overrides Sub OnControlRemoved(ByVal e As System.Windows.Forms.ControlEventArgs)
+        RemoveHandler e.Control.MouseLeave, AddressOf SubControlLeave
+        MyBase.OnControlRemoved(e)
+    End Sub
+
     ''' <summary>
     ''' Moving onto a child also raises MouseLeave. It is passed on only when the cursor is truly
     ''' outside the client area in screen coordinates.

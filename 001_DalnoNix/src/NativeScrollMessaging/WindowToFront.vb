@@ -245,13 +245,14 @@ Namespace DalnoNix.BS.CG.WindowUI
             Dim width As Integer = GetBounds().Width
             Dim height As Integer = GetBounds().Height
 
-            path.AddArc(x, y, GetCornerRadius().TopLeft, GetCornerRadius().TopLeft, 180, 90)
+            ' A zero radius is a square corner: the corner point itself, since AddArc refuses a zero size.
+            If GetCornerRadius().TopLeft > 0 Then path.AddArc(x, y, GetCornerRadius().TopLeft, GetCornerRadius().TopLeft, 180, 90) Else path.AddLine(x, y, x, y)
 
-            path.AddArc(x + width - GetCornerRadius().TopRight, y, GetCornerRadius().TopRight, GetCornerRadius().TopRight, 270, 90)
+            If GetCornerRadius().TopRight > 0 Then path.AddArc(x + width - GetCornerRadius().TopRight, y, GetCornerRadius().TopRight, GetCornerRadius().TopRight, 270, 90) Else path.AddLine(x + width, y, x + width, y)
 
-            path.AddArc(x + width - GetCornerRadius().BottomRigth, y + height - GetCornerRadius().BottomRigth, GetCornerRadius().BottomRigth, GetCornerRadius().BottomRigth, 0, 90)
+            If GetCornerRadius().BottomRigth > 0 Then path.AddArc(x + width - GetCornerRadius().BottomRigth, y + height - GetCornerRadius().BottomRigth, GetCornerRadius().BottomRigth, GetCornerRadius().BottomRigth, 0, 90) Else path.AddLine(x + width, y + height, x + width, y + height)
 
-            path.AddArc(x, y + height - GetCornerRadius().BottomLeft, GetCornerRadius().BottomLeft, GetCornerRadius().BottomLeft, 90, 90)
+            If GetCornerRadius().BottomLeft > 0 Then path.AddArc(x, y + height - GetCornerRadius().BottomLeft, GetCornerRadius().BottomLeft, GetCornerRadius().BottomLeft, 90, 90) Else path.AddLine(x, y + height, x, y + height)
 
             ' Closing adds the left edge, from the end of the bottom-left arc back to the start of
             ' the top-left arc.

@@ -170,11 +170,13 @@ Namespace oyt6AhQIiq56SI9maA
             ' Smoothing mode
             If _isHovered Then
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+            Else
                 e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.Default
             End If
 
             Dim gp As New Drawing2D.GraphicsPath
             Dim mt As New Drawing2D.Matrix
+            Dim br As New SolidBrush(ForeColor), pn As New Pen(ForeColor)
             ' (Width - 11) / 2 is a Double, and converting it to Integer rounds half to even.
             ' Width 24 gives 6.5, which becomes 6. Width 26 gives 7.5, which becomes 8.
             Dim ix As Integer = (Width - 11) / 2
@@ -186,23 +188,25 @@ Namespace oyt6AhQIiq56SI9maA
             If _arrowStyle = ArrowStyle.Minimum Then
                 ' A 2-pixel bar 11 pixels wide, with the 12-wide, 6-high triangle placed 3 pixels
                 ' below it (one pixel gap).
-                e.Graphics.FillRectangle(New SolidBrush(ForeColor), ix, iy, 11, 2)
+                e.Graphics.FillRectangle(br, ix, iy, 11, 2)
                 gp.AddPolygon(RestoreShape)
                 mt.Translate(ix, iy + 3)
                 gp.Transform(mt)
-                e.Graphics.FillPolygon(New SolidBrush(ForeColor), gp.PathPoints)
+                e.Graphics.FillPolygon(br, gp.PathPoints)
             Else
                 gp.AddPolygon(MaximumShape)
                 mt.Translate(ix, iy)
                 gp.Transform(mt)
                 ' Drawing the outline as well as filling it includes the right and bottom edge
                 ' pixels that a fill alone leaves out.
-                e.Graphics.DrawPolygon(New Pen(ForeColor), gp.PathPoints)
-                e.Graphics.FillPolygon(New SolidBrush(ForeColor), gp.PathPoints)
+                e.Graphics.DrawPolygon(pn, gp.PathPoints)
+                e.Graphics.FillPolygon(br, gp.PathPoints)
             End If
 
             gp.Dispose()
             mt.Dispose()
+            br.Dispose()
+            pn.Dispose()
 
         End Sub
 

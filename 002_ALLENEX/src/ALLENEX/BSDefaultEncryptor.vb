@@ -57,11 +57,16 @@ Public Class BSDefaultEncryptor
             Dim cryptoStream As New CryptoStream(memoryStream, tripleDES.CreateDecryptor(), CryptoStreamMode.Read)
             Dim arrByte As Byte() = New Byte(raw.Length - 1) {}
 
-            'read data from cryptic form
-            cryptoStream.Read(arrByte, 0, arrByte.Length)
+            'read data from cryptic form, until the stream ends
+            Dim count As Integer = 0
+            Dim n As Integer
+            Do
+                n = cryptoStream.Read(arrByte, count, arrByte.Length - count)
+                count += n
+            Loop While n > 0 AndAlso count < arrByte.Length
 
             'return the data from the cryptic form
-            Return UTF8Encoding.UTF8.GetString(arrByte).TrimEnd(Chr(0))
+            Return UTF8Encoding.UTF8.GetString(arrByte, 0, count).TrimEnd(Chr(0))
 
         Catch ex As CryptographicException
             Console.WriteLine(BS_CRYPTOGRAPHY_ERR_END, ex.Message)

@@ -225,7 +225,7 @@ Public Class BSRoundButton
     End Property
 
     <System.ComponentModel.Browsable(True), _
-   System.ComponentModel.DefaultValue(GetType(Single), "2"), _
+   System.ComponentModel.DefaultValue(GetType(Single), "8"), _
    System.ComponentModel.Description("速度."), _
        System.ComponentModel.Category("图片设置")> _
     Public Property BSSpeed() As Single
@@ -257,6 +257,11 @@ Public Class BSRoundButton
 
         MyBase.OnControlAdded(e)
 
+    End Sub
+
+    Protected Overrides Sub OnControlRemoved(ByVal e As System.Windows.Forms.ControlEventArgs)
+        RemoveHandler e.Control.MouseLeave, AddressOf SubControlLeave
+        MyBase.OnControlRemoved(e)
     End Sub
 
     ''' <summary>
@@ -399,6 +404,10 @@ Public Class BSRoundButton
         sf.LineAlignment = BSLineAlignment
         Dim sb As New SolidBrush(BSFontColor)
         g.DrawString(BSTxt, BSFont, sb, rf, sf)
+        sb.Dispose()
+        sf.Dispose()
+        pthGrBrush.Dispose()
+        mypath.Dispose()
 
     End Sub
 

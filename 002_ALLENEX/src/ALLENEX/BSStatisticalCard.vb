@@ -469,6 +469,7 @@ Public Class BSStatisticalCard
         txtSizeBottom = GetTXTSize(_TextBottomStrtop1, _TextFontBottomtop1)
         ' The upper row sits above the separator, with its bottom edge 10 px above it.
         txtRectBottom = New Rectangle(BSOffset.Width, Me.Height - BSLineHight - BSOffset.Height - txtSizeBottom.Height - 10, txtSizeBottom.Width, txtSizeBottom.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorBottomtop1)
         '绘制底部文字
         g.DrawString(_TextBottomStrtop1, _TextFontBottomtop1, textBrush, txtRectBottom, sf)
@@ -489,6 +490,7 @@ Public Class BSStatisticalCard
 
         txtSizeBottom = GetTXTSize(_TextBottomStrtop2, _TextFontBottomtop2)
         txtRectBottom = New Rectangle(BSOffset.Width + left1, Me.Height - BSLineHight - BSOffset.Height - txtSizeBottom.Height - 10, txtSizeBottom.Width, txtSizeBottom.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorBottomtop2)
         '绘制底部文字
         g.DrawString(_TextBottomStrtop2, _TextFontBottomtop2, textBrush, txtRectBottom, sf)
@@ -507,9 +509,13 @@ Public Class BSStatisticalCard
                 ' The arrow follows the second value directly, with no gap. It is always 16 x 16,
                 ' whatever the font, and is centred on the value's height. True draws
                 ' dalnonix_ss_top; False draws dalnonix_ss_botton.
-                g.DrawImage(My.Resources.dalnonix_ss_top, New Rectangle(BSOffset.Width + left1 + txtSizeBottom.Width + txtSizeValue.Width + 5, Me.Height - BSLineHight - BSOffset.Height - txtSizeValue.Height - 10 + (txtSizeValue.Height - 16) / 2, 16, 16))
+                Using arrow As Bitmap = My.Resources.dalnonix_ss_top
+                    g.DrawImage(arrow, New Rectangle(BSOffset.Width + left1 + txtSizeBottom.Width + txtSizeValue.Width + 5, Me.Height - BSLineHight - BSOffset.Height - txtSizeValue.Height - 10 + (txtSizeValue.Height - 16) / 2, 16, 16))
+                End Using
             Else
-                g.DrawImage(My.Resources.dalnonix_ss_botton, New Rectangle(BSOffset.Width + left1 + txtSizeBottom.Width + txtSizeValue.Width + 5, Me.Height - BSLineHight - BSOffset.Height - txtSizeValue.Height - 10 + (txtSizeValue.Height - 16) / 2, 16, 16))
+                Using arrow As Bitmap = My.Resources.dalnonix_ss_botton
+                    g.DrawImage(arrow, New Rectangle(BSOffset.Width + left1 + txtSizeBottom.Width + txtSizeValue.Width + 5, Me.Height - BSLineHight - BSOffset.Height - txtSizeValue.Height - 10 + (txtSizeValue.Height - 16) / 2, 16, 16))
+                End Using
             End If
 
         End If
@@ -517,6 +523,7 @@ Public Class BSStatisticalCard
         '绘制顶部文字
         Dim txtSizeTop = GetTXTSize(_TextTopStr, _TextFontTop)
         Dim txtRectTop As Rectangle = New Rectangle(BSOffset.Width, BSTextTopHight + BSOffset.Height, txtSizeTop.Width, txtSizeTop.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorTop)
         g.DrawString(_TextTopStr, _TextFontTop, textBrush, txtRectTop, sf)
         '绘制图标
@@ -524,9 +531,9 @@ Public Class BSStatisticalCard
         If _BSIcoImage IsNot Nothing Then
             iconsize = _BSIcoSize
             ' The icon is right-aligned inside the BSOffset.Width margin and centred on the
-            ' caption's height. Example: a 16 px icon next to a 22 px caption gives y = 20 - (16 -
-            ' 22) / 2 = 23.
-            Dim locol = New Point(Me.Width - iconsize.Width - _BSOffset.Width, BSTextTopHight - ((iconsize.Height - txtSizeTop.Height) / 2))
+            ' caption's height, moved down by BSOffset.Height like the caption. Example: a 16 px
+            ' icon next to a 22 px caption with no offset gives y = 20 - (16 - 22) / 2 = 23.
+            Dim locol = New Point(Me.Width - iconsize.Width - _BSOffset.Width, BSTextTopHight + _BSOffset.Height - ((iconsize.Height - txtSizeTop.Height) / 2))
             g.DrawImage(_BSIcoImage, New Rectangle(locol.X, locol.Y, iconsize.Width, iconsize.Height))
         End If
 
@@ -535,8 +542,12 @@ Public Class BSStatisticalCard
         '绘制顶部文数值
         txtSizeTop = GetTXTSize(_TextTopStrNumber, _TextFontTopNumber)
         txtRectTop = New Rectangle(BSOffset.Width, BSTextTopHight + BSOffset.Height + lefttop, txtSizeTop.Width, txtSizeTop.Height)
+        textBrush.Dispose()
         textBrush = New SolidBrush(_TextColorTopNumber)
         g.DrawString(_TextTopStrNumber, _TextFontTopNumber, textBrush, txtRectTop, sf)
+        textBrush.Dispose()
+        sf.Dispose()
+        ph.Dispose()
     End Sub
 
 
@@ -544,10 +555,12 @@ Public Class BSStatisticalCard
     ''' 获取字符大小
     ''' </summary>
     Private Function GetTXTSize(str As String, myfont As Font) As SizeF
-        ' This runs several times on every paint, and each call creates its own Graphics for the
-        ' control.
-        Dim g As Graphics = Me.CreateGraphics()
-        Dim txtSize As SizeF = g.MeasureString(str, myfont)
+        ' This runs several times on every paint, and each call creates and disposes its own
+        ' Graphics for the control.
+        Dim txtSize As SizeF
+        Using g As Graphics = Me.CreateGraphics()
+            txtSize = g.MeasureString(str, myfont)
+        End Using
         ' Adds one pixel of slack each way, because the text is drawn into a box exactly this size
         ' after it is narrowed to Integer.
         txtSize.Width = txtSize.Width + 1

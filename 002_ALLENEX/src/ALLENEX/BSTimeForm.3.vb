@@ -46,7 +46,7 @@ Partial Public Class BSTimeForm
 	Private _Highlightframe As Boolean = True
 
 
-	<Category("参数设置"), Description("是否显示高光外框."), DefaultValue(GetType(Boolean), "false"), Browsable(True)> Public Property Highlightframe() As Boolean
+	<Category("参数设置"), Description("是否显示高光外框."), DefaultValue(GetType(Boolean), "True"), Browsable(True)> Public Property Highlightframe() As Boolean
 		Get
 			Return _Highlightframe
 		End Get
@@ -179,6 +179,8 @@ Partial Public Class BSTimeForm
 			pthGrBrush.SurroundColors = colors
 			'在这里即为填充圆形高光.
 			g.FillEllipse(pthGrBrush, CSng(Me._mMousPosit.X - Me.Width / 2), CSng(Me._mMousPosit.Y - Me.Height / 2), Me.Width, Me.Height)
+			pthGrBrush.Dispose()
+			path.Dispose()
 		End If
 		' The inner fill sits inside the border. It is offset by half the width using integer
 		' division, shrunk by the width minus 1, and given half the corner radius. With LineLand 3
@@ -223,6 +225,10 @@ Partial Public Class BSTimeForm
 
 		Dim p1 As Pen = New Pen(Color.FromArgb(255, 240, 240, 240), 1)
 		g.DrawLine(p1, pLeft, pRight)
+		strFormat.Dispose()
+		stringBrush.Dispose()
+		p.Dispose()
+		p1.Dispose()
 	End Sub
 	
 	Private Sub BSTimeForm_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint

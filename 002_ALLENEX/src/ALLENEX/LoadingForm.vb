@@ -23,9 +23,11 @@ Partial Public Class LoadingForm
 
     Private Sub LoadingForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         Me.LoadingCircle1.Active = False
+        RemoveHandler Owner.LocationChanged, AddressOf FLocationChanged
+        RemoveHandler Owner.Resize, AddressOf FLocationChanged
     End Sub
 
-    Private Sub FLocationChanged()
+    Private Sub FLocationChanged(ByVal sender As Object, ByVal e As EventArgs)
         Try
 
             Me.Location = New System.Drawing.Point(Me.Owner.Location.X + (Me.Owner.Width - Me.Width) / 2, Me.Owner.Location.Y + (Me.Owner.Height - Me.Height) / 2)

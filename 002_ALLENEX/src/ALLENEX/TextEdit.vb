@@ -35,7 +35,7 @@ Namespace ALLENEX
         Set(ByVal value As String)
             ' Currency text skips IsValid. It only pads or truncates decimals.
             If m_inpType = EditType.BSCurrency Then
-                Dim idx As Integer = value.IndexOf(".")
+                Dim idx As Integer = If(value, "").IndexOf(".")
                 If idx <> -1 Then
                     If value.Length - idx < 3 Then
                         ' One or zero decimals are padded with zeros: "5.1" becomes "5.10".
@@ -63,7 +63,7 @@ Namespace ALLENEX
 #Region "验证格式"
     Private Function IsValid(ByVal val As String, ByVal user As Boolean) As Boolean
         Dim result As Boolean = True
-        If val.Equals("") OrElse val.Equals(String.Empty) Then
+        If String.IsNullOrEmpty(val) Then
             Return result
         End If
         If user Then
@@ -136,6 +136,11 @@ Namespace ALLENEX
             Dim ml As Integer = System.Text.Encoding.Default.GetByteCount(tmp)
             If Not IsValid(tmp, True) OrElse ml > MyBase.MaxLength Then
                 ' Returning True swallows the paste keystroke, so nothing is inserted.
+                Return True
+            End If
+            ' Pasted text goes in converted, as it was checked.
+            If dob.GetDataPresent(System.Windows.Forms.DataFormats.Text) Then
+                Me.SelectedText = TextEdit.ToDBC(CType(dob.GetData(System.Windows.Forms.DataFormats.Text), String))
                 Return True
             End If
         End If

@@ -9,6 +9,7 @@ Namespace DalnoNix.BS_CollapsibleSplitter
 		''' Removed names no longer appear in the designer's property grid for this control.
 		''' </summary>
 		Protected Overrides Sub PreFilterProperties(properties As System.Collections.IDictionary)
+			MyBase.PreFilterProperties(properties)
 			properties.Remove("BackgroundImage")
 			properties.Remove("BackgroundImageLayout")
 			properties.Remove("Image")

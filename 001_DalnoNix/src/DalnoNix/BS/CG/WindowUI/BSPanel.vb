@@ -52,6 +52,11 @@ Namespace DalnoNix.BS.CG.WindowUI
         MyBase.OnControlAdded(e)
     End Sub
 
+    Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
+        RemoveHandler e.Control.MouseLeave, AddressOf SubControlLeave
+        MyBase.OnControlRemoved(e)
+    End Sub
+
     ''' <summary>
     ''' 当鼠标离开当前控件时
     ''' </summary>
@@ -77,7 +82,7 @@ Namespace DalnoNix.BS.CG.WindowUI
     ''' <summary>
     ''' 圆角值
     ''' </summary>
-    <Category("DALNONIX"), DefaultValue(8), Description("圆角值")> _
+    <Category("DALNONIX"), DefaultValue(1), Description("圆角值")> _
     Public Property CornerRadius() As Integer
         Get
             Return _CornerRadius
@@ -111,7 +116,7 @@ Namespace DalnoNix.BS.CG.WindowUI
         End Set
     End Property
 
-    <Category("DALNONIX"), DefaultValue(1), Description("边框宽度，若为0则无边框")> _
+    <Category("DALNONIX"), DefaultValue(0), Description("边框宽度，若为0则无边框")> _
     Public Property BorderWidth() As Integer
         Get
             Return _BorderWidth
@@ -338,16 +343,17 @@ Namespace DalnoNix.BS.CG.WindowUI
             '绘制顶部线条
             Dim BSTopLine = New Pen(BSTopLineColor, BSTopLinewidth)
             g.DrawLine(BSTopLine, New Point(0, BSTopLineHeight), New Point(Width, BSTopLineHeight))
+            BSTopLine.Dispose()
         End If
 
         If _BorderWidth > 0 Then
-            ' Only the top-left corner moves inward. For BorderWidth 3 on a 200x100 panel, the
-            ' rectangle 0,0,199,99 becomes 2,2,197,97, so the right edge stays at 199. A width of
-            ' 1 leaves the rectangle unchanged.
+            ' Every side moves inward by BorderWidth - 1. For BorderWidth 3 on a 200x100 panel,
+            ' the rectangle 0,0,199,99 becomes 2,2,195,95, so the right edge moves to 197. A width
+            ' of 1 leaves the rectangle unchanged.
             rect.X += (_BorderWidth - 1)                                            '绘制边框
             rect.Y += (_BorderWidth - 1)                                            '绘制边框
-            rect.Width -= (_BorderWidth - 1)                                        '绘制边框
-            rect.Height -= (_BorderWidth - 1)                                       '绘制边框
+            rect.Width -= 2 * (_BorderWidth - 1)                                    '绘制边框
+            rect.Height -= 2 * (_BorderWidth - 1)                                   '绘制边框
             GDIHelper.DrawPathBorder(g, New RoundRectangle(rect, New Global.DalnoNix.BS.CG.WindowUI.CornerRadius(_CornerRadius)), _BorderColor, BorderWidth) '绘制边框
         End If
 
@@ -372,6 +378,8 @@ Namespace DalnoNix.BS.CG.WindowUI
         ' The text box is as wide as the whole panel and starts at an x offset, so long titles run
         ' past the right edge and are clipped there.
         g.DrawString(BSText, BSTextFont, b, rect_, sf)
+        b.Dispose()
+        sf.Dispose()
 
         ' The edge lines are drawn last so they sit on top of the background, the border and the
         ' title.
@@ -382,6 +390,7 @@ Namespace DalnoNix.BS.CG.WindowUI
             Dim pointTopRight As New Point(Width - 1, 0)
             Dim PenTop As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(PenTop, pointTopLeft, pointTopRight)
+            PenTop.Dispose()
         End If
 
         If BSFrameButton Then
@@ -390,6 +399,7 @@ Namespace DalnoNix.BS.CG.WindowUI
             Dim pointBottomRight As New Point(Width - 1, Height - 1)
             Dim PenBottom As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(PenBottom, pointBottomLeft, pointBottomRight)
+            PenBottom.Dispose()
         End If
 
         If BSFrameLeft Then
@@ -398,6 +408,7 @@ Namespace DalnoNix.BS.CG.WindowUI
             Dim pointleftBottom As New Point(0, Height - 1)
             Dim PenLeft As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(PenLeft, pointleftTop, pointleftBottom)
+            PenLeft.Dispose()
         End If
 
         If BSFrameRight Then
@@ -406,6 +417,7 @@ Namespace DalnoNix.BS.CG.WindowUI
             Dim pointrightBottom As New Point(Width - 1, Height - 1)
             Dim PenRight As New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(PenRight, pointrightRight, pointrightBottom)
+            PenRight.Dispose()
         End If
 
     End Sub

@@ -450,6 +450,7 @@ Public Class BSButtonEXB
         End Get
         Set(value As Integer)
             _CornerRadius = value
+            ResetRegion()
             Invalidate()
         End Set
     End Property
@@ -597,10 +598,9 @@ Public Class BSButtonEXB
         MyBase.OnKeyUp(e)
         If e.KeyCode = Keys.Space Then
             ' Releasing Space goes back to the default look, not to the highlight used after a
-            ' mouse release. It then raises Click with the key event arguments.
+            ' mouse release. The base Button raises Click for the key itself.
             _ControlState = EnumControlState.[Default]
             Invalidate()
-            OnClick(e)
         End If
     End Sub
 
@@ -630,10 +630,6 @@ Public Class BSButtonEXB
         ' drawing are then painted over it, so they decide what is seen.
         MyBase.OnPaint(e)
         MyBase.OnPaintBackground(e)
-        ' The region is rebuilt on every paint, including each 100 ms tick of the dash animation.
-        ' A new CornerRadius therefore takes effect at the next repaint, even though its setter
-        ' only invalidates.
-        ResetRegion()
         Dim g As Graphics = e.Graphics
         DrawBackGround(g)
         DrawContent(g)
@@ -703,9 +699,8 @@ Public Class BSButtonEXB
         ''计算文字位置
         ''取得文字颜色
         If Not IsNothing(Image) Then
-            ' Only the top-left ImageSize pixels of the image are taken, and they are drawn at
-            ' ImageSize. A larger image is therefore cropped, not scaled down.
-            g.DrawImage(Image, imgRct, 0, 0, _ImageSize.Width, _ImageSize.Height, GraphicsUnit.Pixel)
+            ' The whole image is scaled to ImageSize.
+            g.DrawImage(Image, imgRct)
         End If
         ' A disabled control always uses the grey in UselessColor, whatever the state. ForeColor
         ' applies only if the state is none of the three handled below.
@@ -752,7 +747,7 @@ Public Class BSButtonEXB
             ' Without an icon, the main caption spans the width minus two margins and fills the
             ' area above the lower third. At 100x28 it is (10, 10, 80, 9).
             textRect = New Rectangle(_Margin, _Margin, Width - _Margin * 2, Height - Height / txtbili - _Margin)
-            textRectmin = New Rectangle(_Margin, _Margin + (Height - Height / txtbili), Width - _Margin * 2, Height / txtbili - _Margin)
+            textRectmin = New Rectangle(_Margin, Height - Height / txtbili, Width - _Margin * 2, Height / txtbili)
         Else
             Dim textSize As Size = TextRenderer.MeasureText(Text, Font) '第一段文字的长度
 
@@ -816,7 +811,7 @@ Public Class BSButtonEXB
     ''' <summary>
     ''' Clips the control's window to the rounded outline, so the corners outside the path are
     ''' neither painted nor hit. The previous region is disposed before it is replaced. A radius of
-    ''' zero or less returns without touching the region, so the region set before stays in place.
+    ''' zero or less removes the region, so the control is square again.
     ''' </summary>
     Private Sub ResetRegion()
         If _CornerRadius > 0 Then
@@ -827,7 +822,14 @@ Public Class BSButtonEXB
             End If
 
             Region = New Region(path.ToGraphicsBezierPath())
+        Else
+            Region = Nothing
         End If
+    End Sub
+
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then mTime.Dispose()
+        MyBase.Dispose(disposing)
     End Sub
 End Class
 

@@ -57,10 +57,11 @@ Public Class BSCheckBoxEX
                 Invalidate()
             End If
             _radian = value
+            ResetRegion()
         End Set
     End Property
     Private _linecolor As Color = Color.FromArgb(255, 192, 192, 192)
-    <Browsable(True), Description("外框颜色."), DefaultValue(GetType(Color), "255,255,255,255")>
+    <Browsable(True), Description("外框颜色."), DefaultValue(GetType(Color), "255,192,192,192")>
     <Category("文本设置")>
     Public Property LineColor() As Color
         Get
@@ -191,15 +192,22 @@ Public Class BSCheckBoxEX
     End Sub
 
     Private Sub ResetRegion()
-        ' With Radian 0 or less, any region set earlier is kept.
+        ' With Radian 0 or less, the region is removed.
         If Radian > 0 Then
             Dim rect As New Rectangle(Point.Empty, Size)
             Dim roundRect As New RoundRectangle(rect, New CornerRadius(Radian))
             ' The previous region is disposed before it is replaced, because this runs on every
-            ' paint and resize.
+            ' resize.
             If Region IsNot Nothing Then Region.Dispose()
             Region = New Region(roundRect.ToGraphicsBezierPath)
+        Else
+            Region = Nothing
         End If
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then mTime.Dispose()
+        MyBase.Dispose(disposing)
     End Sub
 
     Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
@@ -232,7 +240,6 @@ Public Class BSCheckBoxEX
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
         MyBase.OnPaintBackground(e)
-        ResetRegion()
         Dim g As Graphics = e.Graphics
         Drawing(g)
     End Sub

@@ -274,8 +274,7 @@ Public Class BSDataGridView
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub BSAllSelect()
-        ' The row count passes through Int16, so more than 32767 rows throws OverflowException.
-        Dim vRow As Integer = Convert.ToInt16(Me.Rows.Count.ToString)
+        Dim vRow As Integer = Convert.ToInt32(Me.Rows.Count.ToString)
         Dim i As Integer
 
         For i = 0 To vRow - 1
@@ -294,12 +293,12 @@ Public Class BSDataGridView
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub BSReverseSelect()
-        Dim vRow As Integer = Convert.ToInt16(Me.Rows.Count.ToString)
+        Dim vRow As Integer = Convert.ToInt32(Me.Rows.Count.ToString)
         Dim i As Integer
         For i = 0 To vRow - 1
             Dim chk As DataGridViewCheckBoxCell = Me.Rows(i).Cells("clo_checked")
             Dim isChecked As Boolean = Convert.ToBoolean(chk.Value)
-            chk.Value = Not chk.Value
+            chk.Value = Not isChecked
         Next
     End Sub
 
@@ -310,7 +309,6 @@ Public Class BSDataGridView
     Public Sub BSDelete()
         '禁用当前控件
         Me.Enabled = False
-        ' Here the count uses Int32, so there is no Int16 limit.
         Dim vRow As Integer = Convert.ToInt32(Me.Rows.Count.ToString)
         Dim i As Integer
         ' Walks from the last row to the first so that a handler which removes row i through
@@ -331,6 +329,8 @@ Public Class BSDataGridView
                 RaiseEvent BSDeleteID(id, i)
             End If
         Next
+        '恢复当前控件
+        Me.Enabled = True
     End Sub
 
     ''' <summary>
@@ -464,14 +464,22 @@ Public Class BSDataGridView
             End If
             If e.Data.GetDataPresent(GetType(DataGridViewRow)) Then
                 Dim row As DataGridViewRow = CType(e.Data.GetData(GetType(DataGridViewRow)), DataGridViewRow)
-                Rows.Remove(row)
                 selectionIdx = idx
-                ' The target index is taken before the removal, so moving a row downwards lands it
-                ' one place lower. For example, dragging row 2 onto row 5 of ten rows removes row
-                ' 2, and the row originally at 5 shifts to 4, so the moved row ends up after it.
-                ' WinForms refuses Rows.Insert while DataSource is set, so reordering only works
-                ' on an unbound grid.
-                Rows.Insert(idx, row)
+                ' The moved row ends at idx. For example, dragging row 2 onto row 5 of ten rows
+                ' shifts rows 3 to 5 up by one, so the moved row ends up after the row that was at 5.
+                If TypeOf row.DataBoundItem Is DataRowView Then
+                    ' WinForms refuses Rows.Insert while DataSource is set, so a bound grid moves the
+                    ' values of the data rows between the two places instead.
+                    Dim values As Object() = CType(row.DataBoundItem, DataRowView).Row.ItemArray
+                    Dim stepTo As Integer = If(idx > row.Index, 1, -1)
+                    For k As Integer = row.Index To idx - stepTo Step stepTo
+                        CType(Rows(k).DataBoundItem, DataRowView).Row.ItemArray = CType(Rows(k + stepTo).DataBoundItem, DataRowView).Row.ItemArray
+                    Next
+                    CType(Rows(idx).DataBoundItem, DataRowView).Row.ItemArray = values
+                Else
+                    Rows.Remove(row)
+                    Rows.Insert(idx, row)
+                End If
 
                 ' At least one row exists here because idx is at least 0. This clears the
                 ' selection of the initial current cell so only the moved row stays selected.

@@ -54,6 +54,11 @@ Public Class BSPanel
         MyBase.OnControlAdded(e)
     End Sub
 
+    Protected Overrides Sub OnControlRemoved(ByVal e As ControlEventArgs)
+        RemoveHandler e.Control.MouseLeave, AddressOf SubControlLeave
+        MyBase.OnControlRemoved(e)
+    End Sub
+
     '移除Panel的鼠标离开事件
     Protected Overrides Sub OnMouseLeave(ByVal e As EventArgs)
         ' Moving from the panel onto a child still leaves the pointer inside the client rectangle
@@ -81,7 +86,7 @@ Public Class BSPanel
 #Region "Property"
 
     <Category("DALNONIX")>
-    <DefaultValue(8)>
+    <DefaultValue(1)>
     <Description("圆角值")>
     Public Property CornerRadius() As Integer
         Get
@@ -121,7 +126,7 @@ Public Class BSPanel
     End Property
 
     <Category("DALNONIX")>
-    <DefaultValue(1)>
+    <DefaultValue(0)>
     <Description("边框宽度，若为0则无边框")>
     Public Property BorderWidth() As Integer
         Get
@@ -357,15 +362,17 @@ Public Class BSPanel
         If Not BSTopLinewidth <= 0 Then
             Dim mypen As Pen = New Pen(BSTopLineColor, _TopLinewidth)
             g.DrawLine(mypen, New Point(0, _TopLineHeight), New Point(Me.Width, _TopLineHeight))
+            mypen.Dispose()
         End If
         '画边框
         If _BorderWidth > 0 Then
-            ' The rectangle moves in by width-1 and shrinks by the same amount. For width 3 on
-            ' 199x99 this gives X=2, Y=2, 197x97. A width of 1 leaves it unchanged.
+            ' The rectangle moves in by width-1 and shrinks by twice that, so all four strokes stay
+            ' inside. For width 3 on 199x99 this gives X=2, Y=2, 195x95. A width of 1 leaves it
+            ' unchanged.
             rect.X += _BorderWidth - 1
             rect.Y += _BorderWidth - 1
-            rect.Width -= _BorderWidth - 1
-            rect.Height -= _BorderWidth - 1
+            rect.Width -= 2 * (_BorderWidth - 1)
+            rect.Height -= 2 * (_BorderWidth - 1)
             GDIHelper.DrawPathBorder(g, New RoundRectangle(rect, New CornerRadius(_CornerRadius)), _BorderColor, BorderWidth)
         End If
         '画图标
@@ -388,6 +395,8 @@ Public Class BSPanel
         Dim solidBrush As New SolidBrush(BSTextColor)
         '画字符串
         g.DrawString(BSText, BSTextFont, solidBrush, rectText, sf)
+        solidBrush.Dispose()
+        sf.Dispose()
 
         '显示边及颜色 边的顺序是：上 下 左 右
         If BSFrameTop = True Then
@@ -397,6 +406,7 @@ Public Class BSPanel
             Dim point2 As Point = New Point(Me.Width - 1, 0)
             Dim mypen As Pen = New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(mypen, point1, point2)
+            mypen.Dispose()
         End If
 
         If BSFrameButton = True Then
@@ -404,6 +414,7 @@ Public Class BSPanel
             Dim point2 As Point = New Point(Me.Width - 1, Me.Height - 1)
             Dim mypen As Pen = New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(mypen, point1, point2)
+            mypen.Dispose()
         End If
 
         If BSFrameLeft = True Then
@@ -411,6 +422,7 @@ Public Class BSPanel
             Dim point2 As Point = New Point(0, Me.Height - 1)
             Dim mypen As Pen = New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(mypen, point1, point2)
+            mypen.Dispose()
         End If
 
         If BSFrameRight = True Then
@@ -418,6 +430,7 @@ Public Class BSPanel
             Dim point2 As Point = New Point(Me.Width - 1, Me.Height - 1)
             Dim mypen As Pen = New Pen(BSSegmentingLineColor, 1)
             e.Graphics.DrawLine(mypen, point1, point2)
+            mypen.Dispose()
         End If
 
     End Sub

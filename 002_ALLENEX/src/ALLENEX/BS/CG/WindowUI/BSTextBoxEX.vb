@@ -415,7 +415,7 @@ Namespace ALLENEX.BS.CG.WindowUI
         ''' 圆角半径
         ''' </summary>
         <Description("圆角的半径值")>
-        <DefaultValue(1)>
+        <DefaultValue(0)>
         <Category("DALNONIX")>
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)>
         Public Property BSCornerRadius As Integer
@@ -424,6 +424,7 @@ Namespace ALLENEX.BS.CG.WindowUI
             End Get
             Set(value As Integer)
                 _CornerRadius = value
+                ResetRegion()
                 Invalidate()
             End Set
         End Property
@@ -804,9 +805,6 @@ Namespace ALLENEX.BS.CG.WindowUI
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
             MyBase.OnPaint(e)
             MyBase.OnPaintBackground(e)
-            ' Rebuilding the region on every paint is what makes a new BSCornerRadius take effect,
-            ' since its setter only invalidates.
-            ResetRegion()
             Dim g As Graphics = e.Graphics
             DrawBackGround(g)
             DrawContent(g)
@@ -821,8 +819,9 @@ Namespace ALLENEX.BS.CG.WindowUI
             BSTextBoxEX.SendMessage(Me.TextBox.Handle, &H1501, 0, watermark)
         End Sub
         Private Sub ResetRegion()
-            ' Only a positive radius clips the control. The previous Region is disposed before it
-            ' is replaced, so repeated rebuilds do not pile up region handles.
+            ' Only a positive radius clips the control; zero removes the clipping. The previous
+            ' Region is disposed before it is replaced, so repeated rebuilds do not pile up region
+            ' handles.
             If _CornerRadius > 0 Then
                 Dim rect As Rectangle = New Rectangle(Point.Empty, Me.Size)
                 Dim rr As RoundRectangle = New RoundRectangle(rect, New CornerRadius(_CornerRadius))
@@ -831,7 +830,13 @@ Namespace ALLENEX.BS.CG.WindowUI
                 End If
 
                 Me.Region = New Region(rr.ToGraphicsBezierPath())
+            Else
+                Me.Region = Nothing
             End If
+        End Sub
+        Protected Overrides Sub Dispose(disposing As Boolean)
+            If disposing Then Me.mTime.Dispose()
+            MyBase.Dispose(disposing)
         End Sub
         Private Sub BeginTime()
             DottedOff += 1.0F
