@@ -176,7 +176,7 @@ Namespace oyt6AhQIiq56SI9maA
 
             Dim gp As New Drawing2D.GraphicsPath
             Dim mt As New Drawing2D.Matrix
-            Dim br As New SolidBrush(ForeColor), pn As New Pen(ForeColor)
+            Dim br As New SolidBrush(ForeColor)
             ' (Width - 11) / 2 is a Double, and converting it to Integer rounds half to even.
             ' Width 24 gives 6.5, which becomes 6. Width 26 gives 7.5, which becomes 8.
             Dim ix As Integer = (Width - 11) / 2
@@ -199,14 +199,15 @@ Namespace oyt6AhQIiq56SI9maA
                 gp.Transform(mt)
                 ' Drawing the outline as well as filling it includes the right and bottom edge
                 ' pixels that a fill alone leaves out.
-                e.Graphics.DrawPolygon(pn, gp.PathPoints)
+                Using pn As New Pen(ForeColor)
+                    e.Graphics.DrawPolygon(pn, gp.PathPoints)
+                End Using
                 e.Graphics.FillPolygon(br, gp.PathPoints)
             End If
 
             gp.Dispose()
             mt.Dispose()
             br.Dispose()
-            pn.Dispose()
 
         End Sub
 
