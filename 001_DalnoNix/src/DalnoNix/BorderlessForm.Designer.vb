@@ -1,4 +1,4 @@
-Namespace F0mBTrKKqK5GPv2ZYPe
+Namespace DalnoNix
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Class BorderlessForm
         Inherits System.Windows.Forms.Form

@@ -1,4 +1,4 @@
-Namespace F0mBTrKKqK5GPv2ZYPe
+Namespace DalnoNix
     Partial Class BorderlessForm
         Inherits Form
 

@@ -1,4 +1,4 @@
-Namespace oyt6AhQIiq56SI9maA
+Namespace DalnoNix
     <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
     Partial Class CaptionButtonGlyph
 

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace oyt6AhQIiq56SI9maA
+Namespace DalnoNix
     <System.ComponentModel.ToolboxItem(False)> _
     Partial Class CaptionButtonGlyph
         Inherits Control
