@@ -161,7 +161,7 @@ Public Class BSDanXuanButton
         End Set
     End Property
 
-   Private Sub BSDanXuanRichPanel_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
+   Private Sub BSDanXuanButton_Paint(sender As Object, e As PaintEventArgs) Handles MyBase.Paint
         DrawBorder(e.Graphics)
     End Sub
     Private Sub DrawBorder(g As Graphics)

@@ -357,7 +357,7 @@ Public Property BSDeFen() As Decimal
         End Set
     End Property
 #End Region
-    Private Sub BSNavigationButton_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub BSExplainButtonEx_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
     End Sub
 
@@ -365,28 +365,28 @@ Public Property BSDeFen() As Decimal
     ''' Only one colour timer runs at a time, so leaving mid-darken turns around from the current
     ''' colour.
     ''' </summary>
-    Private Sub BSNavigationButton_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseEnter
+    Private Sub BSExplainButtonEx_MouseEnter(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseEnter
         Me.jinru.Enabled = True
         Me.likai.Enabled = False
     End Sub
 
-    Private Sub BSNavigationButton_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseLeave
+    Private Sub BSExplainButtonEx_MouseLeave(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MouseLeave
         Me.jinru.Enabled = False
         Me.likai.Enabled = True
     End Sub
 
-    Private Sub BSNavigationButton_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
+    Private Sub BSExplainButtonEx_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseDown
         MouseIsDown = True
         Me.Invalidate()
     End Sub
 
-    Private Sub BSNavigationButton_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
+    Private Sub BSExplainButtonEx_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Me.MouseUp
         MouseIsDown = False
         Me.Invalidate()
     End Sub
 
 
-    Private Sub BSNavigationButton_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
+    Private Sub BSExplainButtonEx_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
         GDIHelper.InitializeGraphics(e.Graphics)
 
         Dim rect As Rectangle = New Rectangle(0, 0, Width, Height)

@@ -8,7 +8,7 @@ Namespace DalnoNix
 <System.Drawing.ToolboxBitmap(GetType(System.Windows.Forms.Button))> _
 Public Class BSImgAButton
 
-    Private Sub PngButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub BSImgAButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         Me.BackgroundImage = CBtnanxia
         ' Screen position of the control's top-left corner, kept so quyunei can later test the
         ' cursor against the control bounds.
@@ -16,15 +16,15 @@ Public Class BSImgAButton
         chazhi.Y = Cursor.Position.Y - e.Y
     End Sub
 
-    Private Sub PngButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
+    Private Sub BSImgAButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         Me.BackgroundImage = CBtnjinru
     End Sub
 
-    Private Sub PngButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+    Private Sub BSImgAButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         Me.BackgroundImage = CBtnzhengchang
     End Sub
 
-    Private Sub PngButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub BSImgAButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         ' Returns to the hover image only if the pointer is released over the control. Otherwise
         ' the pressed image stays until MouseLeave.
         If quyunei() Then

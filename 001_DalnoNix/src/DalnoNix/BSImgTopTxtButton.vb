@@ -73,8 +73,8 @@ Public Class BSImgTopTxtButton
                         Try
                             If TypeOf TempC Is BSImgTopTxtButton Then
                                 If Not (TempC.Equals(Me)) Then
-                                    Dim MSBSINA As BSImgTopTxtButton = TempC
-                                    MSBSINA.IsJiaoDian = False
+                                    Dim otherButton As BSImgTopTxtButton = TempC
+                                    otherButton.IsJiaoDian = False
                                 End If
                             End If
                         Catch ex As System.Exception
@@ -282,28 +282,28 @@ Public Class BSImgTopTxtButton
     End Property
 #End Region
 #Region "事件"
-    Private Sub BSNavigationButton_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub BSImgTopTxtButton_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
     End Sub
 
     ''' <summary>
     ''' MouseLeave starts the fade back, except while IsJiaoDian is True.
     ''' </summary>
-    Private Sub BSNavigationButton_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
+    Private Sub BSImgTopTxtButton_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         jinru.Enabled = True
         likai.Enabled = False
     End Sub
 
-    Private Sub BSNavigationButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+    Private Sub BSImgTopTxtButton_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         If IsJiaoDian Then Return
         jinru.Enabled = False
         likai.Enabled = True
     End Sub
-    Private Sub BSNavigationButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub BSImgTopTxtButton_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         MouseIsDown = True
         Me.Invalidate()
     End Sub
-    Private Sub BSNavigationButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub BSImgTopTxtButton_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         MouseIsDown = False
         Me.Invalidate()
     End Sub
@@ -315,7 +315,7 @@ Public Class BSImgTopTxtButton
             Return mysf
         End Using
     End Function
-    Private Sub BSNavigationButton_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub BSImgTopTxtButton_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         e.Graphics.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         e.Graphics.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
