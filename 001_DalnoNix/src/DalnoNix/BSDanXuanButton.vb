@@ -94,8 +94,7 @@ Public Class BSDanXuanButton
                 Try
                     ' Any parent works. With no parent the loop throws, the outer Try swallows
                     ' it, and other buttons keep their focus flag.
-                    Dim CC1 As Control = Parent
-                    For Each ctrl As Control In CC1.Controls
+                    For Each ctrl As Control In Parent.Controls
                         Try
                             If TypeOf (ctrl) Is BSDanXuanButton Then
                                 If Not ctrl.Equals(Me) Then
@@ -202,9 +201,9 @@ Public Class BSDanXuanButton
 
         format1.LineAlignment = StringAlignment.Center
 
-        Dim brush1 As New SolidBrush((BSTextColor))
+        Dim brush1 As New SolidBrush(BSTextColor)
 
-        g.DrawString((BSText), (BSTextFont), brush1, rect1, format1)
+        g.DrawString(BSText, BSTextFont, brush1, rect1, format1)
         brush1.Dispose()
         format1.Dispose()
     End Sub

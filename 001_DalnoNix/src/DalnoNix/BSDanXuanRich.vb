@@ -108,8 +108,7 @@ Public Class BSDanXuanRich
                 If BSDanXuanOrDuoXuan Then
                     ' Any parent works. With no parent the loop throws, the error is swallowed,
                     ' and nothing else changes.
-                    Dim CC1 As Control = Me.Parent
-                    For Each ctrl As Control In CC1.Controls
+                    For Each ctrl As Control In Me.Parent.Controls
                         Try
                             If TypeOf (ctrl) Is BSDanXuanRich Then
                                 ' Skipping Me keeps the state just toggled above.

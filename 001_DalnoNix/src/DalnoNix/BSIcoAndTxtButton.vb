@@ -31,7 +31,7 @@ Public Class BSIcoAndTxtButton
     Private _BSFrameButton As Boolean = False
     Private _BSFrameLeft As Boolean = False
     Private _BSFrameRight As Boolean = False
-    Private _Offset As Point = New Size(0, 0)
+    Private _Offset As Point = New Point(0, 0)
     Private _IsJiaoDian As Boolean = False
     Private _BSIsJianBianBK As Boolean = True
 
@@ -56,13 +56,12 @@ Public Class BSIcoAndTxtButton
                 Try
                     ' This works in any parent. With no parent the loop throws here, the exception
                     ' is swallowed, and no other button changes.
-                    Dim _ParentForm As Control = Parent
-                    For Each contol_ As Control In _ParentForm.Controls
+                    For Each control_ As Control In Parent.Controls
                         Try
-                            If (TypeOf contol_ Is BSIcoAndTxtButton) Then
+                            If (TypeOf control_ Is BSIcoAndTxtButton) Then
                                 ' Skip this button, or it would clear its own focus.
-                                If Not contol_.Equals(Me) Then
-                                    Dim otherButton As BSIcoAndTxtButton = DirectCast(contol_, BSIcoAndTxtButton)
+                                If Not control_.Equals(Me) Then
+                                    Dim otherButton As BSIcoAndTxtButton = DirectCast(control_, BSIcoAndTxtButton)
                                     otherButton.IsJiaoDian = False
                                 End If
                             End If

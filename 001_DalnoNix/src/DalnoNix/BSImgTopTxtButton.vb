@@ -68,8 +68,7 @@ Public Class BSImgTopTxtButton
                 Try
                     ' Siblings are cleared in any parent. With no parent, the loop raises an
                     ' exception here that is swallowed, so no other control is changed.
-                    Dim Temp As Control = Me.Parent
-                    For Each TempC As Control In Temp.Controls
+                    For Each TempC As Control In Me.Parent.Controls
                         Try
                             If TypeOf TempC Is BSImgTopTxtButton Then
                                 If Not (TempC.Equals(Me)) Then

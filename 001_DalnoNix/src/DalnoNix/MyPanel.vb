@@ -24,8 +24,7 @@ Public Class MyPanel
     ''' child still raises the panel's MouseLeave.
     ''' </summary>
     Protected Overrides Sub OnControlAdded(ByVal e As System.Windows.Forms.ControlEventArgs)
-        Dim mC As Control = e.Control
-        AddHandler mC.MouseLeave, AddressOf SubControlLeave
+        AddHandler e.Control.MouseLeave, AddressOf SubControlLeave
         MyBase.OnControlAdded(e)
     End Sub
 

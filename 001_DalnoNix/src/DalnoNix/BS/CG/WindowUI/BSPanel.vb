@@ -22,7 +22,7 @@ Namespace DalnoNix.BS.CG.WindowUI
     Private _BSText As String = ""
     Private _BSIcoImage As Bitmap
     Private _BSIcoSize As Size = New Size(16, 16)
-    Private _Offset As Point = New Size(15, 15)
+    Private _Offset As Point = New Point(15, 15)
     Private _BSSegmentingLineColor As Color = Color.FromArgb(220, 220, 220)
     Private _BSFrameTop As Boolean = False
     Private _BSFrameButton As Boolean = False
