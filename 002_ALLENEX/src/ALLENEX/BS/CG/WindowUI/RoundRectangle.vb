@@ -1,6 +1,5 @@
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
-Imports ALLENEX.BS.CG.WindowUI
 
 Namespace ALLENEX.BS.CG.WindowUI
 ''' <summary>
