@@ -183,7 +183,7 @@ Partial Public Class BSNavigationBarPanel
         End Set
     End Property
 
-    Private Sub BSNavigationButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
+    Private Sub BSNavigationBarPanel_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseEnter
         '进入按钮
         If Me.BSIsJianBian Then
             Me.jinru.Enabled = True
@@ -191,7 +191,7 @@ Partial Public Class BSNavigationBarPanel
         End If
     End Sub
 
-    Private Sub BSNavigationButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
+    Private Sub BSNavigationBarPanel_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
         '离开按钮
         If Me.BSIsJianBian Then
             Me.jinru.Enabled = False
@@ -199,13 +199,13 @@ Partial Public Class BSNavigationBarPanel
         End If
     End Sub
 
-    Private Sub BSNavigationButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub BSNavigationBarPanel_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         '点击上
         Me.MouseIsDown = True
         Me.Refresh()
     End Sub
 
-    Private Sub BSNavigationButton_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub BSNavigationBarPanel_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
         '点击上
         Me.MouseIsDown = False
         Me.Refresh()
@@ -216,9 +216,9 @@ Partial Public Class BSNavigationBarPanel
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         MyBase.OnPaint(e)
-        BSwinRiLi_Paint(Me, e)
+        BSNavigationBarPanel_Paint(Me, e)
     End Sub
-    Private Sub BSwinRiLi_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub BSNavigationBarPanel_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         Try
             Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
             Dim ColorBrush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Color.FromArgb(BSColorA, BSColorR, BSColorG, BSColorB), Drawing2D.LinearGradientMode.Horizontal)
@@ -333,7 +333,7 @@ Partial Public Class BSNavigationBarPanel
         Me.Refresh()
     End Sub
 
-    Private Sub BSPanel_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub BSNavigationBarPanel_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         Me.Refresh()
     End Sub
 

@@ -299,9 +299,9 @@ Public Class BSRoundButton
     End Sub
 
     Private Sub BSRoundButton_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
-        SurroundingSub(e.Graphics)
+        DrawButton(e.Graphics)
     End Sub
-    Private Sub SurroundingSub(ByVal g As Graphics)
+    Private Sub DrawButton(ByVal g As Graphics)
         ' Skips painting when the control is not wider and taller than twice SideWidth, because
         ' the ellipse sizes would be zero or negative.
         If Me.Width > SideWidth * 2 And Me.Height > SideWidth * 2 Then

@@ -308,7 +308,7 @@ Public Class BSButtonEXB
         End Set
     End Property
 
-    Private UselessColor As Object = Color.FromArgb(159, 159, 159)
+    Private DisabledTxtColor As Color = Color.FromArgb(159, 159, 159)
 
     Private OutLineType As BSLINETYPR = BSLINETYPR.Solid
     <Browsable(True), Category("DALNONIX"), Description("外框直线类型：实线 虚线")>
@@ -702,16 +702,16 @@ Public Class BSButtonEXB
             ' The whole image is scaled to ImageSize.
             g.DrawImage(Image, imgRct)
         End If
-        ' A disabled control always uses the grey in UselessColor, whatever the state. ForeColor
+        ' A disabled control always uses the grey in DisabledTxtColor, whatever the state. ForeColor
         ' applies only if the state is none of the three handled below.
-        Dim textColor As Color = If(Me.Enabled, ForeColor, UselessColor) ''默认颜色
+        Dim textColor As Color = If(Me.Enabled, ForeColor, DisabledTxtColor) ''默认颜色
         Select Case _ControlState
             Case EnumControlState.[Default]
-                textColor = If(Me.Enabled, DefaultTxtColor, UselessColor)
+                textColor = If(Me.Enabled, DefaultTxtColor, DisabledTxtColor)
             Case EnumControlState.HeightLight
-                textColor = If(Me.Enabled, HeightLightTxtColor, UselessColor)
+                textColor = If(Me.Enabled, HeightLightTxtColor, DisabledTxtColor)
             Case EnumControlState.Focused
-                textColor = If(Me.Enabled, FocusedTxtColor, UselessColor)
+                textColor = If(Me.Enabled, FocusedTxtColor, DisabledTxtColor)
         End Select
 
         ' Image-first layouts draw both captions right-aligned, against the right margin and away
