@@ -252,8 +252,7 @@ Public Class BSRoundButton
     ''' </summary>
     Protected Overrides Sub OnControlAdded(ByVal e As System.Windows.Forms.ControlEventArgs)
         '在组件添加时给子组件添加鼠标离开事件
-        Dim com As Control = e.Control
-        AddHandler com.MouseLeave, AddressOf SubControlLeave
+        AddHandler e.Control.MouseLeave, AddressOf SubControlLeave
 
         MyBase.OnControlAdded(e)
 
@@ -358,13 +357,13 @@ Public Class BSRoundButton
                     Dim sizef2 As Size = BSSize
                     ' BSPosition is worked out again on every paint, so a value set from outside
                     ' is overwritten. Its setter calls Invalidate only when the value changes.
-                    BSPosition = New PointF(CSng(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2) + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
+                    BSPosition = New PointF(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2 + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
                     GDIHelper.DrawImage(g, New Rectangle(New Point(BSPosition.X, BSPosition.Y), BSImage.Size), BSImage, BSSize)
                 Case System.Windows.Forms.ImageLayout.Tile
 
                     Dim sizef As Size = New Size(CInt(Me.Height - OffSideWidth * 2), CInt(Me.Height - OffSideWidth * 2))
                     Dim sizef2 As Size = BSSize
-                    BSPosition = New PointF(CSng(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2) + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
+                    BSPosition = New PointF(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2 + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
                     GDIHelper.DrawImage(g, New Rectangle(New Point(BSPosition.X, BSPosition.Y), BSImage.Size), BSImage, BSSize)
                 Case System.Windows.Forms.ImageLayout.Center
                     Dim sizef As Size = New Size(CInt(Me.Height - OffSideWidth * 2), CInt(Me.Height - OffSideWidth * 2))
@@ -373,7 +372,7 @@ Public Class BSRoundButton
                     ' The image is centred in the main circle's bounding square. At 180x180 that
                     ' square is 116 wide and starts at x 32, so a 32x32 image lands at (74, 62)
                     ' while SideWidth is 20.
-                    BSPosition = New PointF(CSng(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2) + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
+                    BSPosition = New PointF(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2 + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
 
 
                     GDIHelper.DrawImage(g, New Rectangle(New Point(BSPosition.X, BSPosition.Y), BSImage.Size), BSImage, BSImage.Size)
@@ -381,7 +380,7 @@ Public Class BSRoundButton
                     Dim sizef As Size = New Size(CInt(Me.Height - OffSideWidth * 2), CInt(Me.Height - OffSideWidth * 2))
 
                     Dim sizef2 As Size = BSImage.Size
-                    BSPosition = New PointF(CSng(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2) + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
+                    BSPosition = New PointF(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2 + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
 
 
                     GDIHelper.DrawImage(g, New Rectangle(New Point(BSPosition.X, BSPosition.Y), BSImage.Size), BSImage, BSImage.Size)
@@ -389,7 +388,7 @@ Public Class BSRoundButton
 
                     Dim sizef As Size = New Size(CInt(Me.Height - OffSideWidth * 2), CInt(Me.Height - OffSideWidth * 2))
                     Dim sizef2 As Size = BSImage.Size
-                    BSPosition = New PointF(CSng(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2) + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
+                    BSPosition = New PointF(CSng(Me.Width - (Me.Height - OffSideWidth * 2)) / 2 + (sizef.Width - sizef2.Width) / 2, SideWidth + CInt((sizef.Height - sizef2.Height) / 2))
                     GDIHelper.DrawImage(g, New Rectangle(New Point(BSPosition.X, BSPosition.Y), BSImage.Size), BSImage)
 
             End Select

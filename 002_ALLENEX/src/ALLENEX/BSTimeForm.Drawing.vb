@@ -279,14 +279,12 @@ Partial Public Class BSTimeForm
 			' Works like a radio group: clicking marks this control focused and clears IsFocus on
 			' every other BSTimeForm with the same parent. Errors are swallowed, so a control with
 			' no parent only marks itself.
-			Dim Pudi As Object = Me.Parent
-			For Each ctl As Control In Pudi.Controls
+			For Each ctl As Control In Me.Parent.Controls
 
 				Try
 					If TypeOf ctl Is BSTimeForm Then
 						If Not ctl.Equals(Me) Then
-							Dim BS = CType(ctl, BSTimeForm)
-							BS.IsFocus = False
+							DirectCast(ctl, BSTimeForm).IsFocus = False
 
 						End If
 					End If
@@ -356,9 +354,9 @@ Partial Public Class BSTimeForm
 	''' negative factor lightens. For example, (100,50,10) with 20 gives (80,30,0).
 	''' </summary>
 	Public Shared Function ChangeColor(ByVal color As Color, ByVal correctionFactor As Single) As Color
-		Dim red As Single = CSng(color.R)
-		Dim green As Single = CSng(color.G)
-		Dim blue As Single = CSng(color.B)
+		Dim red As Single = color.R
+		Dim green As Single = color.G
+		Dim blue As Single = color.B
 
 		red -= correctionFactor
 		green -= correctionFactor

@@ -10,8 +10,7 @@ Partial Public Class BSTimeForm
     ''' of the panel still reports a leave.
     ''' </summary>
     Protected Overrides Sub OnControlAdded(ByVal e As System.Windows.Forms.ControlEventArgs)
-        Dim QsObject As Control = e.Control
-        AddHandler QsObject.MouseLeave, AddressOf SubControlLeave
+        AddHandler e.Control.MouseLeave, AddressOf SubControlLeave
         MyBase.OnControlAdded(e)
     End Sub
     Protected Overrides Sub OnMouseLeave(ByVal e As System.EventArgs)

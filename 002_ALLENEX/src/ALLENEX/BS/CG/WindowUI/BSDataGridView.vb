@@ -274,7 +274,7 @@ Public Class BSDataGridView
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub BSAllSelect()
-        Dim vRow As Integer = Convert.ToInt32(Me.Rows.Count.ToString)
+        Dim vRow As Integer = Me.Rows.Count
         Dim i As Integer
 
         For i = 0 To vRow - 1
@@ -293,7 +293,7 @@ Public Class BSDataGridView
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub BSReverseSelect()
-        Dim vRow As Integer = Convert.ToInt32(Me.Rows.Count.ToString)
+        Dim vRow As Integer = Me.Rows.Count
         Dim i As Integer
         For i = 0 To vRow - 1
             Dim chk As DataGridViewCheckBoxCell = Me.Rows(i).Cells("clo_checked")
@@ -309,7 +309,7 @@ Public Class BSDataGridView
     Public Sub BSDelete()
         '禁用当前控件
         Me.Enabled = False
-        Dim vRow As Integer = Convert.ToInt32(Me.Rows.Count.ToString)
+        Dim vRow As Integer = Me.Rows.Count
         Dim i As Integer
         ' Walks from the last row to the first so that a handler which removes row i through
         ' BSDeleteIDOK does not shift the indexes of rows still to be visited.
@@ -368,7 +368,7 @@ Public Class BSDataGridView
     Public Shared Function GetTableToTable(ByVal dgv As DataTable) As DataTable
         Dim myTable As New DataTable
         For i As Integer = 0 To dgv.Columns.Count - 1
-            Dim Col As New DataColumn(dgv.Columns(i).ColumnName.ToString)
+            Dim Col As New DataColumn(dgv.Columns(i).ColumnName)
             myTable.Columns.Add(Col)
         Next
         For j As Integer = 0 To dgv.Rows.Count - 1
@@ -377,7 +377,7 @@ Public Class BSDataGridView
             For k As Integer = 0 To dgv.Columns.Count - 1
                 ' Every value is stored as text, and DBNull becomes an empty string. Column names
                 ' are kept, but all column types become String. A Nothing table throws.
-                row(k) = Convert.ToString(dgv.Rows(j).Item(k).ToString())
+                row(k) = dgv.Rows(j).Item(k).ToString()
             Next
             myTable.Rows.Add(row)
         Next

@@ -13,9 +13,9 @@ Namespace ALLENEX.BS.CG.WindowUI
         Public Overrides Property Text As String
             Get
                 Try
-                    Return Convert.ToDateTime(Me.Value).ToString(RA.CustomFormat_DatePicker)
+                    Return Me.Value.ToString(RA.CustomFormat_DatePicker)
                 Catch ex As Exception
-                    Return Convert.ToDateTime(Now).ToString(RA.CustomFormat_DatePicker)
+                    Return Now.ToString(RA.CustomFormat_DatePicker)
                 End Try
             End Get
             Set(ByVal value As String)

@@ -48,9 +48,8 @@ Public Class BSPanel
 #Region "Painter"
 
     Protected Overrides Sub OnControlAdded(ByVal e As ControlEventArgs)
-        Dim ctrol As System.Windows.Forms.Control = e.Control
         '鼠标离开事件  传入子控件的鼠标离开事件
-        AddHandler ctrol.MouseLeave, AddressOf SubControlLeave
+        AddHandler e.Control.MouseLeave, AddressOf SubControlLeave
         MyBase.OnControlAdded(e)
     End Sub
 

@@ -68,9 +68,9 @@ Namespace ALLENEX.BS.CG.WindowUI
             RaiseEvent BSDownKeyUp(sender, e)
         End Sub
         Private Sub _DownEnter(ByVal sender As Object, ByVal e As KeyPressEventArgs)
-            ' Only Enter (character 13) raises BSDownEnter. The sender passed on is the inner box,
+            ' Only Enter (a carriage return) raises BSDownEnter. The sender passed on is the inner box,
             ' not this control.
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 RaiseEvent BSDownEnter(sender, e)
             End If
         End Sub
