@@ -22,8 +22,8 @@ Public Class DBoxTS
     End Sub
 
     Private Sub 提示通知信息_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
-        Dim darkblueBrush As New SolidBrush(Color.FromArgb(100, 100, 100))
-        Dim redBrush As New SolidBrush(Color.FromArgb(100, 100, 100))
+        Dim titleBrush As New SolidBrush(Color.FromArgb(100, 100, 100))
+        Dim textBrush As New SolidBrush(Color.FromArgb(100, 100, 100))
         Dim myPoint As New Point(20, 20)
         Dim myPen As New Pen(Color.FromArgb(232, 232, 232), 1.0F)
         With e.Graphics
@@ -37,9 +37,9 @@ Public Class DBoxTS
             ' The title sits right of the 25-pixel icon: (20,20) offset by (30,7) gives (50,27),
             ' and the message below starts at (50,77).
             myPoint.Offset(30, 7)
-            .DrawString(Me.bsname, New Font("微软雅黑", 10, FontStyle.Bold), darkblueBrush, myPoint)
+            .DrawString(Me.bsname, New Font("微软雅黑", 10, FontStyle.Bold), titleBrush, myPoint)
             myPoint.Offset(0, 50)
-            .DrawString(Me.bstxt, New Font("微软雅黑", 10), redBrush, myPoint)
+            .DrawString(Me.bstxt, New Font("微软雅黑", 10), textBrush, myPoint)
 
         End With
 
