@@ -533,8 +533,8 @@ Public Class BSStatisticalCard
             ' The icon is right-aligned inside the BSOffset.Width margin and centred on the
             ' caption's height, moved down by BSOffset.Height like the caption. Example: a 16 px
             ' icon next to a 22 px caption with no offset gives y = 20 - (16 - 22) / 2 = 23.
-            Dim locol = New Point(Me.Width - iconsize.Width - _BSOffset.Width, BSTextTopHight + _BSOffset.Height - ((iconsize.Height - txtSizeTop.Height) / 2))
-            g.DrawImage(_BSIcoImage, New Rectangle(locol.X, locol.Y, iconsize.Width, iconsize.Height))
+            Dim iconLocation = New Point(Me.Width - iconsize.Width - _BSOffset.Width, BSTextTopHight + _BSOffset.Height - ((iconsize.Height - txtSizeTop.Height) / 2))
+            g.DrawImage(_BSIcoImage, New Rectangle(iconLocation.X, iconLocation.Y, iconsize.Width, iconsize.Height))
         End If
 
         ' The headline figure starts 10 px below the bottom of the caption.
