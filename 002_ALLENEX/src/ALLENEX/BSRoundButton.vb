@@ -453,8 +453,8 @@ Public Class BSRoundButton
             Invalidate()
         Else
             SideWidth = SideWidth + 1
-            If SideWidth >= 20 Then
-                SideWidth = 20
+            If SideWidth >= mSideWidth Then
+                SideWidth = mSideWidth
                 Timer1.Stop()
             End If
             Invalidate()

@@ -19,7 +19,7 @@ Public Class BSPanel
     Private _BSText As String = ""
     Private _BSIcoImage As Bitmap
     Private _BSIcoSize As Size = New Size(16, 16)
-    Private _Offset As Point = New Size(15, 15)  '控件内部的偏移量
+    Private _Offset As Point = New Point(15, 15)  '控件内部的偏移量
     Private _BSSegmentingLineColor As Color = Color.FromArgb(220, 220, 220)
     Private _BSFrameTop As Boolean = False   '顶部边框线显示
     Private _BSFrameButton As Boolean = False   '底部边框线显示
